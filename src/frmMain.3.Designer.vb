@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonDownOpen As System.Windows.Forms.Button
+    Friend WithEvents ButtonUpOpen As System.Windows.Forms.Button
+    Friend WithEvents ListViewScenarioOpen As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeaderSelectedAnimations As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeaderDuration As System.Windows.Forms.ColumnHeader
+    Friend WithEvents CheckBoxPreviewScenarioOpen As System.Windows.Forms.CheckBox
+    Friend WithEvents tabPagesMode As System.Windows.Forms.TabControl
+    Friend WithEvents GroupBoxScenarioWhenPharmacyClosed As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonRemoveAllClosed As System.Windows.Forms.Button
+    Friend WithEvents ButtonRemoveClosed As System.Windows.Forms.Button
+    Friend WithEvents ButtonBottomClosed As System.Windows.Forms.Button
+    Friend WithEvents ButtonTopClosed As System.Windows.Forms.Button
+    Friend WithEvents ButtonDownClosed As System.Windows.Forms.Button
+    Friend WithEvents ButtonUpClosed As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxPreviewScenarioClosed As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBoxScenarioWhenPharmacyOnDuty As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonRemoveAllOnDuty As System.Windows.Forms.Button
+    Friend WithEvents ButtonRemoveOnDuty As System.Windows.Forms.Button
+    Friend WithEvents ButtonBottomOnDuty As System.Windows.Forms.Button
+    Friend WithEvents ButtonTopOnDuty As System.Windows.Forms.Button
+    Friend WithEvents ButtonDownOnDuty As System.Windows.Forms.Button
+    Friend WithEvents ButtonUpOnDuty As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxPreviewScenarioOnDuty As System.Windows.Forms.CheckBox
+    Friend WithEvents ListViewScenarioClosed As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ListViewScenarioOnDuty As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ButtonUploadScenarioOpen As System.Windows.Forms.Button
+    Friend WithEvents NotifyIconLEDCross As System.Windows.Forms.NotifyIcon
+    Friend WithEvents ContextMenuStripSystemTray As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItemLEDCross As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItemOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemClosed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemOnDuty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemAuto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItemExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TimerPeriodicDeviceTest As System.Windows.Forms.Timer
+    Friend WithEvents RemoveAnimationFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetPasswordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PharmacyOnDutyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemResetDevice As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+End Class
