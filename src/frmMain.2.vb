@@ -102,6 +102,7 @@ Partial Public Class frmMain
         device.RFCommunication = My.Settings.RFCommunication
         device.BTCommunication = My.Settings.BTCommunication
         SummerToolStripMenuItem.Checked = My.Settings.Daylight
+        DaylightSavingTime = My.Settings.Daylight
 
         Me.Cursor = Cursors.WaitCursor
 
