@@ -252,8 +252,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Checks every used slot from 1 to 100 against the device by asking for the file G\i.adf. It
-    ''' fails unless the reply contains the stored CRC in hex.
+    ''' Checks every animation i from 1 to 100 (slot i - 1) against the device by asking for the
+    ''' file G\i.adf. It fails unless the reply contains the stored CRC in hex.
     ''' </summary>
     Private Function SyncAnimationsWithCross() As Boolean
         Try
@@ -262,7 +262,7 @@ Partial Public Class frmMain
             Dim i As Integer
             Dim j As Short
             For i = 1 To 100
-                If animationFile(i) IsNot Nothing Then
+                If animationFile(i - 1) IsNot Nothing Then
                     Dim str3 As String = New String(CType("" & Chr(1) & "Z00" & Chr(2) & "G" & Chr(82) _
                                 & "flash:\" & "G" & Chr(92) & CStr(i) & ".adf" & Chr(4), Char()))
                     Dim s2 As String = ""
@@ -290,6 +290,16 @@ Partial Public Class frmMain
             Return False
         End Try
     End Function
+
+    Private Sub SychnorizeAnimationLibraryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SychnorizeAnimationLibraryToolStripMenuItem.Click
+        Me.Cursor = Cursors.WaitCursor
+        If SyncAnimationsWithCross() Then
+            MsgBox("Η βιβλιοθήκη κινούμενων γραφικών είναι συγχρονισμένη με τη συσκευή.", MsgBoxStyle.Information)
+        Else
+            MsgBox("Η βιβλιοθήκη κινούμενων γραφικών δεν είναι συγχρονισμένη με τη συσκευή.", MsgBoxStyle.Exclamation)
+        End If
+        Me.Cursor = Cursors.Default
+    End Sub
 
     Private Sub TextBoxLine1_GotFocus(sender As Object, e As System.EventArgs) Handles TextBoxLine1.GotFocus
         txtboxLineSelected = 1
@@ -335,7 +345,7 @@ Partial Public Class frmMain
             iChar = iChar + convHex((Hex(data(i))), 2)
         Next
         strtemp = iChar
-        tmplt = pck.FrameCreationW(device.Address, calcTypecd(device.DeviceType), strtemp, _
+        tmplt = pck.FrameCreationW(CShort("&H" & device.Address), calcTypecd(device.DeviceType), strtemp, _
         1, Chr(78), Chr(67), deviceFilePath)
 
         ' The "SP" command is written once before any packet. The "GP" command in Comm is what
@@ -583,7 +593,7 @@ Partial Public Class frmMain
     ''' disabled and grayed while the dialog is open.
     ''' </summary>
     Private Sub ButtonUploadScenarioOpen_Click(ByVal sender As System.Object, _
-    ByVal e As System.EventArgs) Handles ButtonUploadScenarioOpen.Click
+    ByVal e As System.EventArgs) Handles ButtonUploadScenarioOpen.Click, UploadScenarioToDeviceToolStripMenuItem.Click
 
         '*** Variables ***
         Dim StoredLabelColor As Color
