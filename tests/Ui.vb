@@ -30,6 +30,12 @@ Public Class Ui
             LEDCross.My.Settings(setting.Name) = ComponentModel.TypeDescriptor.GetConverter(setting.PropertyType).ConvertFromInvariantString(CStr(setting.DefaultValue))
         Next
         File.Delete(Path.Combine(Folder, "loader.tmp"))
+        ' The library as it ships, whatever an earlier test added or removed.
+        Directory.Delete(Path.Combine(Folder, "Animations"), True)
+        Directory.CreateDirectory(Path.Combine(Folder, "Animations"))
+        For Each shipped As String In Directory.GetFiles(Path.Combine(Folder, "..", "..", "..", "..", "src", "Animations"))
+            File.Copy(shipped, Path.Combine(Folder, "Animations", Path.GetFileName(shipped)))
+        Next
         Dim type As Type = GetType(Ui).Assembly.GetType(args(0))
         Try
             type.GetMethod(args(1)).Invoke(Activator.CreateInstance(type), Nothing)
@@ -138,9 +144,17 @@ Public Class Ui
     ''' <summary>
     ''' Calls an event handler that has no PerformClick, such as a label's Click.
     ''' </summary>
-    Public Shared Sub Raise(ByVal form As Form, ByVal handler As String)
-        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {form, EventArgs.Empty})
+    Public Shared Sub Raise(ByVal form As Form, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {form, If(e, EventArgs.Empty)})
     End Sub
+
+    Public Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Dim type As Type = owner.GetType()
+        Do Until type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing
+            type = type.BaseType
+        Loop
+        Return type.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
+    End Function
 
     Private Shared Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watch.Tick
         For Each f As Form In New ArrayList(Application.OpenForms)
