@@ -41,6 +41,27 @@ Public Class FrameTests
     End Sub
 
     <Fact>
+    Public Sub TextOf200CharactersIsOneBlockAndOneMoreMakesTwo()
+        Dim packet As New LEDCross.clsPacket()
+        Assert.Equal(Chr(1) & "Z01" & Chr(2) & "WTC010000" & New String("X"c, 200) & Chr(3) & "46D4" & Chr(4),
+                     packet.FrameCreationW(1, "Z"c, New String("X"c, 200), 1, "T"c, "C"c))
+        Dim frames() As String = packet.FrameCreationW(1, "Z"c, New String("X"c, 201), 1, "T"c, "C"c).Split(Chr(4))
+        Assert.Equal(3, frames.Length)
+        Assert.StartsWith(Chr(1) & "Z01" & Chr(2) & "WTC010001" & New String("X"c, 200) & Chr(3), frames(0))
+        Assert.StartsWith(Chr(1) & "Z01" & Chr(2) & "WTC010002X" & Chr(3), frames(1))
+    End Sub
+
+    <Fact>
+    Public Sub NamedFileGoesIn400CharacterBlocksTheLastMarkedFFFF()
+        Dim data As String = String.Concat(Enumerable.Repeat("AB", 450))
+        Dim frames() As String = New LEDCross.clsPacket().FrameCreationW(&H1F, "Z"c, data, 1, "N"c, "C"c, "flash:\G\1.adf").Split(Chr(4))
+        Assert.Equal(4, frames.Length)
+        Assert.Equal(Chr(1) & "Z1F" & Chr(2) & "WNflash:\G\1.adf 0001" & data.Substring(0, 400) & Chr(3) & "6CB4", frames(0))
+        Assert.Equal(Chr(1) & "Z1F" & Chr(2) & "WNflash:\G\1.adf 0002" & data.Substring(400, 400) & Chr(3) & "6CB5", frames(1))
+        Assert.Equal(Chr(1) & "Z1F" & Chr(2) & "WNflash:\G\1.adf FFFF" & data.Substring(800) & Chr(3) & "2049", frames(2))
+    End Sub
+
+    <Fact>
     Public Sub Crc32OfKnownBytes()
         Assert.Equal(&H373C5870, New LEDCross.clsCRC32().GetCrc32(System.Text.Encoding.ASCII.GetBytes("123456789")))
     End Sub
