@@ -7,7 +7,7 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 [ "$here/ptyfix.so" -nt "$here/ptyfix.c" ] || gcc -shared -fPIC -o "$here/ptyfix.so" "$here/ptyfix.c" -ldl
-dotnet build "$here/SignStandIn" -nologo -v q >/dev/null
+[ "$here/SignStandIn/bin/Debug/net48/SignStandIn.exe" -nt "$here/SignStandIn/SignStandIn.vb" ] || dotnet build "$here/SignStandIn" -nologo -v q >/dev/null
 [ "${1:-}" = build ] && exit 0
 dir=${1:-$here/../src/bin/Debug/net48}
 shift || true

@@ -17,6 +17,7 @@ Public Class Ui
     Private Shared WithEvents watch As Timer
     Private Shared invoker As Control
     Private Shared failure As Exception
+    Private Shared answered As New List(Of Form)
 
     ''' <summary>
     ''' The child process: runs one test on a fresh program state; exit code 1 on failure.
@@ -164,8 +165,12 @@ Public Class Ui
 
     Private Shared Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watch.Tick
         For Each f As Form In New ArrayList(Application.OpenForms)
+            ' A box can take more than one Close, so it is closed at every tick but read once.
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                If Not answered.Contains(f) Then
+                    answered.Add(f)
+                    Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                End If
                 f.Close()
             End If
         Next
