@@ -60,13 +60,14 @@ Public Class Ui
         ' Once seen: the first window of a run could not reach the new Xvfb; that alone is tried again.
         For attempt As Integer = 1 To 2
             File.Delete(Path.Combine(Folder, "failure.txt"))
-            Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Folder, "LEDCross.Tests.exe") & """ " & test.GetType().FullName & " " & method) With {.UseShellExecute = False})
+            Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Folder, "LEDCross.Tests.exe") & """ " & test.GetType().FullName & " " & method) With {.UseShellExecute = False, .RedirectStandardError = True})
+            Dim errors As Threading.Tasks.Task(Of String) = child.StandardError.ReadToEndAsync()
             If Not child.WaitForExit(120000) Then
                 child.Kill()
                 child.WaitForExit()
             End If
             If child.ExitCode = 0 Then Return True
-            failureText = If(File.Exists(Path.Combine(Folder, "failure.txt")), File.ReadAllText(Path.Combine(Folder, "failure.txt")), "exit code " & child.ExitCode)
+            failureText = If(File.Exists(Path.Combine(Folder, "failure.txt")), File.ReadAllText(Path.Combine(Folder, "failure.txt")), "exit code " & child.ExitCode & ": " & errors.Result)
             If Not failureText.Contains("Could not open display") Then Exit For
         Next
         Throw New Xunit.Sdk.XunitException(failureText)
