@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
+Imports System.Runtime.InteropServices
 
 ''' <summary>
 ''' Runs the tests of the window as the program runs: each in a child process of this assembly, in
@@ -38,17 +39,24 @@ Public Class Ui
             File.Copy(shipped, Path.Combine(Folder, "Animations", Path.GetFileName(shipped)))
         Next
         Dim type As Type = GetType(Ui).Assembly.GetType(args(0))
+        Dim result As Integer = 0
         Try
             type.GetMethod(args(1)).Invoke(Activator.CreateInstance(type), Nothing)
             If failure IsNot Nothing Then Throw New TargetInvocationException(failure)
-            Return 0
         Catch ex As TargetInvocationException
             File.WriteAllText(Path.Combine(Folder, "failure.txt"), ex.InnerException.ToString())
-            Return 1
-        Finally
-            StopSign()
+            result = 1
         End Try
+        StopSign()
+        ' Mono can fail finalizing the closed dialogs once GDI+ is shut down at exit, so the
+        ' child leaves with its result at once.
+        ExitNow(result)
+        Return result
     End Function
+
+    <DllImport("libc", EntryPoint:="_exit")>
+    Private Shared Sub ExitNow(ByVal code As Integer)
+    End Sub
 
     ''' <summary>
     ''' In the test runner, runs the calling test in a child process and returns True, failing
