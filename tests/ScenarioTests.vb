@@ -103,8 +103,8 @@ Public Class ScenarioTests
         Ui.StartSign()
         Dim main As LEDCross.frmMain = Ui.StartMain()
         For Each tab As String In {"Open", "Closed", "OnDuty"}
-            Dim list As ListView = CType(main.GetType().GetField("_ListViewScenario" & tab, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), ListView)
-            Dim click As Action(Of String) = Sub(name) CType(main.GetType().GetField("_Button" & name & tab, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), Button).PerformClick()
+            Dim list As ListView = CType(Ui.Field(main, "_ListViewScenario" & tab), ListView)
+            Dim click As Action(Of String) = Sub(name) CType(Ui.Field(main, "_Button" & name & tab), Button).PerformClick()
             Dim order As Func(Of String) = Function() String.Join(",", list.Items.Cast(Of ListViewItem)().Select(Function(item) item.SubItems(1).Text))
             main.tabPagesMode.SelectedIndex = Array.IndexOf(New String() {"Open", "Closed", "OnDuty"}, tab)
             AddAnimation(main, 1, 1)
@@ -130,7 +130,7 @@ Public Class ScenarioTests
             click("Bottom")
             Assert.Equal("1,5,3", order())
             ' Preview cycles the entries: the second (Κύλιση φωτός) comes after the first second.
-            Dim preview As CheckBox = CType(main.GetType().GetField("_CheckBoxPreviewScenario" & tab, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), CheckBox)
+            Dim preview As CheckBox = CType(Ui.Field(main, "_CheckBoxPreviewScenario" & tab), CheckBox)
             preview.Checked = True
             Ui.WaitFor(Function() main.animationFileToPreview IsNot Nothing AndAlso main.animationFileToPreview.Description = "Κύλιση φωτός", 10)
             preview.Checked = False

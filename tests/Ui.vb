@@ -178,7 +178,7 @@ Public Class Ui
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 If Not answered.Contains(f) Then
                     answered.Add(f)
-                    Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                    Messages.Add(CStr(Field(f, "msgbox_text")))
                 End If
                 f.Close()
             End If
