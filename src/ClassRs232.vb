@@ -27,7 +27,7 @@ Public Class ClassRs232
         mPort.WriteBufferSize = bufferSize
         mPort.ReadTimeout = timeoutMs
         mPort.WriteTimeout = timeoutMs
-        mPort.Encoding = System.Text.Encoding.GetEncoding(28591)
+        mPort.Encoding = System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
         mPort.Open()
     End Sub
 
@@ -40,7 +40,8 @@ Public Class ClassRs232
     End Sub
 
     ''' <summary>
-    ''' Each character goes out as one byte, so codes 128 to 255 are sent unchanged.
+    ''' Each character goes out as the one byte that Asc gives it, in the current culture's ANSI code
+    ''' page (1253 for Greek), as the checksums count it.
     ''' </summary>
     Public Sub Write(ByVal data As String)
         mPort.Write(data)

@@ -189,6 +189,20 @@ Public Class ScenarioTests
     End Sub
 
     <Fact>
+    Public Sub GreekTextReachesTheSignWholeUnderTheGreekCulture()
+        If Ui.Delegated(Me) Then Return
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("el-GR")
+        Ui.StartSign()
+        Dim main As LEDCross.frmMain = Ui.StartMain()
+        ChooseText(main, "ΦΑΡΜΑΚΕΙΟ", "OPEN")
+        main.ButtonAdd.PerformClick()
+        main.ButtonUploadScenarioOpen.PerformClick()
+        Ui.SignSaid("[01] activated")
+        Assert.Contains("[01] stored text file TC01: " & CType(Scenario(main, "MMDLsOpen")(0), LEDCross.clsSelectedAnim).buildMMDL() & vbLf, Ui.SignLog())
+        Assert.DoesNotContain("dropped", Ui.SignLog())
+    End Sub
+
+    <Fact>
     Public Sub TrayHidesAndRestoresTheWindowAndExitKeepsTheScenarios()
         If Ui.Delegated(Me) Then Return
         Ui.StartSign()

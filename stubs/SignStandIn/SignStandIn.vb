@@ -54,8 +54,11 @@ Module SignStandIn
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Frames hold one character a byte; the printout reads them in the sign's Greek code page, 1253.
+    ''' </summary>
     Sub Log(ByVal text As String)
-        Console.Error.WriteLine(text)
+        Console.Error.WriteLine(Encoding.GetEncoding(1253).GetString(Encoding.GetEncoding(28591).GetBytes(text)))
         Console.Error.Flush()
     End Sub
 
