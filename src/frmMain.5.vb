@@ -36,16 +36,32 @@ Partial Public Class frmMain
             If ComboBoxTemplate.SelectedIndex = 0 Then 'full Sized
             Else
                 deleteTxtBox.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\Animations\Animations_Small.ini", System.Text.Encoding.Default)
+                oneLine = deleteTxtBox.Lines(ComboBoxTemplate.SelectedIndex - 1)
+                deleteTxtBox.Text = deleteTxtBox.Text.Replace(oneLine + vbCrLf, "")
+                My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\Animations\Animations_Small.ini", deleteTxtBox.Text, False)
                 loadAnimationFiles_small()
+                animationFile_small(ComboBoxTemplate.SelectedIndex - 1) = Nothing
             End If
         Else            'large animation
             deleteTxtBox.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\Animations\Animations.ini", System.Text.Encoding.Default)
             oneLine = deleteTxtBox.Lines(ComboBoxAnimationLibrary.SelectedIndex - 1)
-            deleteTxtBox.Text = deleteTxtBox.Text.Replace(oneLine, "")
+            ' The line goes with its break: a blank line ends loadAnimationFiles' parse.
+            deleteTxtBox.Text = deleteTxtBox.Text.Replace(oneLine + vbCrLf, "")
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\Animations\Animations.ini", deleteTxtBox.Text, False)
             Call loadAnimationFiles()
+            animationFile(ComboBoxAnimationLibrary.SelectedIndex - 1) = Nothing
         End If
         newIndex = ComboBoxAnimationLibrary.SelectedIndex - 1
+        ' The combos list the slots anew, as at start.
+        While ComboBoxAnimationLibrary.Items.Count > 1
+            ComboBoxAnimationLibrary.Items.RemoveAt(1)
+        End While
+        While ComboBoxTemplate.Items.Count > 1
+            ComboBoxTemplate.Items.RemoveAt(1)
+        End While
+        iiLoader = 0
+        iiLoader_small = 0
+        loadAnimes()
     End Sub
 
     Private Sub SetPasswordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetPasswordToolStripMenuItem.Click

@@ -229,7 +229,7 @@ Public Class ScenarioTests
     End Sub
 
     <Fact>
-    Public Sub NewAnimationIsCopiedListedAndUploadedThenRemoved()
+    Public Sub NewAnimationIsCopiedListedAndUploaded()
         If Ui.Delegated(Me) Then Return
         ' The sign at address 0B (channel 2): the upload frames carry it as hex.
         Ui.StartSign("11")
@@ -249,10 +249,29 @@ Public Class ScenarioTests
         Assert.Equal("Φάρος", main.ComboBoxAnimationLibrary.Items(3))
         Dim crc As Integer = New LEDCross.clsCRC32().GetCrc32(File.ReadAllBytes(picked))
         Ui.SignSaid("[0B] stored file flash:\G\3.adf: 6452 bytes, CRC " & Hex(crc))
-        main.ComboBoxAnimationLibrary.SelectedIndex = 3
+    End Sub
+
+    <Fact>
+    Public Sub RemovedAnimationAndTemplateLeaveTheLibraryForGood()
+        If Ui.Delegated(Me) Then Return
+        Ui.StartSign()
+        Dim main As LEDCross.frmMain = Ui.StartMain()
+        Dim ini As Func(Of String, String) = Function(name) File.ReadAllText(Path.Combine(Ui.Folder, "Animations", name))
+        main.ComboBoxAnimationLibrary.SelectedIndex = 2
         main.RemoveAnimationFileToolStripMenuItem.PerformClick()
-        Assert.DoesNotContain("Anim3=", File.ReadAllText(Path.Combine(Ui.Folder, "Animations", "Animations.ini")))
-        Assert.Contains("Anim2=", File.ReadAllText(Path.Combine(Ui.Folder, "Animations", "Animations.ini")))
+        Assert.Equal(New Object() {"Κείμενο", "Αναβόσβημα"}, main.ComboBoxAnimationLibrary.Items.Cast(Of Object)().ToArray())
+        Assert.Equal("Anim1=Αναβόσβημα.cadf" & vbCrLf, ini("Animations.ini"))
+        ' With the text entry picked, its template is the one removed.
+        main.ComboBoxAnimationLibrary.SelectedIndex = 0
+        main.ComboBoxTemplate.SelectedIndex = 1
+        main.RemoveAnimationFileToolStripMenuItem.PerformClick()
+        Assert.Equal(New Object() {"Κανένα"}, main.ComboBoxTemplate.Items.Cast(Of Object)().ToArray())
+        Assert.Equal("", ini("Animations_Small.ini"))
+        main.ExitToolStripMenuItem1.PerformClick()
+        Ui.WaitFor(Function() Not main.Visible, 10)
+        main = Ui.StartMain()
+        Assert.Equal(New Object() {"Κείμενο", "Αναβόσβημα"}, main.ComboBoxAnimationLibrary.Items.Cast(Of Object)().ToArray())
+        Assert.Equal(1, main.ComboBoxTemplate.Items.Count)
     End Sub
 
     <Fact>
