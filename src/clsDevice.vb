@@ -135,7 +135,7 @@ Public Class clsDevice
 
     ''' <summary>
     ''' Logout with up to five tries. After the fifth miss it stops silently. A timeout from
-    ''' readFromDevice is not caught here, so it skips the port close.
+    ''' readFromDevice is not caught here and reaches the caller, after the port close.
     ''' </summary>
     Public Sub disconnectDevice(Optional ByVal Portclosing As Boolean = True)
         Dim readPacket, writePacket As String
@@ -146,21 +146,24 @@ Public Class clsDevice
 
                 Dim trys As Integer = 5
 
-                Do
-                    readPacket = readFromDevice(writePacket)
-                    Thread.Sleep(400)
-                    If readPacket.IndexOf(Chr(2) & "P0" & Chr(3)) >= 0 Then
-                        Exit Do
-                    Else
-                        trys -= 1
-                        If trys = 0 Then
+                Try
+                    Do
+                        readPacket = readFromDevice(writePacket)
+                        Thread.Sleep(400)
+                        If readPacket.IndexOf(Chr(2) & "P0" & Chr(3)) >= 0 Then
                             Exit Do
+                        Else
+                            trys -= 1
+                            If trys = 0 Then
+                                Exit Do
+                            End If
                         End If
+                    Loop
+                Finally
+                    If Portclosing = True Then
+                        m_CommPort.Close()
                     End If
-                Loop
-                If Portclosing = True Then
-                    m_CommPort.Close()
-                End If
+                End Try
         End Select
     End Sub
 

@@ -64,41 +64,44 @@ Public Class frmBrightness
     End Sub
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Dim hexAddress As String = frmMain.device.Address
-        frmMain.device.Address = frmMain.device.convHex(Hex(CInt("&H" & frmMain.device.Address) + CInt(ComboBoxSelectDevice.Text) - 1), 2)
-        Dim manualStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "F%" + Chr(4))
-        Dim autoStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "F%L" + Chr(4))
-        If Not frmMain.device.connectDevice(True, False) Then
-            frmMain.device.Address = hexAddress
-            Exit Sub
-        End If
-        Dim bsqStr As String = frmMain.device.readFromDevice(manualStr)
-        ' This keeps the reply from just after STX, so the offsets below count from the first
-        ' reply character.
-        bsqStr = bsqStr.Substring(bsqStr.IndexOf(Chr(2)) + 1, bsqStr.IndexOf(Chr(3)) - bsqStr.IndexOf(Chr(2)))
-        If bsqStr.Substring(0, 2) = "E%" Then
-            ' A level outside 1 to 16 makes the TrackBar throw. Only the call from Load catches
-            ' this.
-            Dim manualBSQLevel As Integer = CInt("&H" & bsqStr.Substring(2, 2))
-            TrackBarManualBrightnessLevel.Value = manualBSQLevel
-            ' Mode codes "00" and "22" match the ones written by btnSetBrightness_Click. "11"
-            ' leaves both radio buttons unchanged.
-            Select Case bsqStr.Substring(4, 2)
-                Case "00"
-                    RadioButtonManual.Checked = True
-                Case "11"
-                Case "22"
-                    RadioButtonAutomatic.Checked = True
-            End Select
-            bsqStr = frmMain.device.readFromDevice(autoStr)
-            bsqStr = bsqStr.Substring(bsqStr.IndexOf(Chr(2)) + 1, bsqStr.IndexOf(Chr(3)) - bsqStr.IndexOf(Chr(2)))
-            ' The reply looks like "E%L01,10", which gives a minimum of 1 and a maximum of 16.
-            If bsqStr.Substring(0, 3) = "E%L" Then
-                Dim autoMinBSQLevel As Integer = CInt("&H" & bsqStr.Substring(3, 2))
-                TrackBarAutoMinLevel.Value = autoMinBSQLevel
-                Dim autoMaxBSQLevel As Integer = CInt("&H" & bsqStr.Substring(6, 2))
-                TrackBarAutoMaxLevel.Value = autoMaxBSQLevel
+        Try
+            frmMain.device.Address = frmMain.device.convHex(Hex(CInt("&H" & frmMain.device.Address) + CInt(ComboBoxSelectDevice.Text) - 1), 2)
+            Dim manualStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "F%" + Chr(4))
+            Dim autoStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "F%L" + Chr(4))
+            If Not frmMain.device.connectDevice(True, False) Then
+                frmMain.device.Address = hexAddress
+                Exit Sub
             End If
-        End If
+            Dim bsqStr As String = frmMain.device.readFromDevice(manualStr)
+            ' This keeps the reply from just after STX, so the offsets below count from the first
+            ' reply character.
+            bsqStr = bsqStr.Substring(bsqStr.IndexOf(Chr(2)) + 1, bsqStr.IndexOf(Chr(3)) - bsqStr.IndexOf(Chr(2)))
+            If bsqStr.Substring(0, 2) = "E%" Then
+                ' A level outside 1 to 16 makes the TrackBar throw; the catch below leaves the dialog
+                ' as it was and goes on to restore the address and log out.
+                Dim manualBSQLevel As Integer = CInt("&H" & bsqStr.Substring(2, 2))
+                TrackBarManualBrightnessLevel.Value = manualBSQLevel
+                ' Mode codes "00" and "22" match the ones written by btnSetBrightness_Click. "11"
+                ' leaves both radio buttons unchanged.
+                Select Case bsqStr.Substring(4, 2)
+                    Case "00"
+                        RadioButtonManual.Checked = True
+                    Case "11"
+                    Case "22"
+                        RadioButtonAutomatic.Checked = True
+                End Select
+                bsqStr = frmMain.device.readFromDevice(autoStr)
+                bsqStr = bsqStr.Substring(bsqStr.IndexOf(Chr(2)) + 1, bsqStr.IndexOf(Chr(3)) - bsqStr.IndexOf(Chr(2)))
+                ' The reply looks like "E%L01,10", which gives a minimum of 1 and a maximum of 16.
+                If bsqStr.Substring(0, 3) = "E%L" Then
+                    Dim autoMinBSQLevel As Integer = CInt("&H" & bsqStr.Substring(3, 2))
+                    TrackBarAutoMinLevel.Value = autoMinBSQLevel
+                    Dim autoMaxBSQLevel As Integer = CInt("&H" & bsqStr.Substring(6, 2))
+                    TrackBarAutoMaxLevel.Value = autoMaxBSQLevel
+                End If
+            End If
+        Catch ex As Exception
+        End Try
         frmMain.device.Address = hexAddress
         Try
             frmMain.device.disconnectDevice(True)

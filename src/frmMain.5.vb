@@ -113,7 +113,10 @@ Partial Public Class frmMain
             If ii = 0 Then
                 If Not device.connectDevice(True, False) Then Exit Sub
             Else
-                If Not device.connectDevice(False, False) Then Exit Sub
+                If Not device.connectDevice(False, False) Then
+                    device.Address = baseStr
+                    Exit Sub
+                End If
             End If
             device.Address = baseStr
         Next

@@ -60,6 +60,7 @@ Public Class frmSettingDevice
                    "support@vendor.example" & vbNewLine & _
                    "Σειριακό Κλειδί: - " & serial & " -", MsgBoxStyle.Information)
         Catch exc As Exception
+            frmMain.device.justCloseCommunication()
             MsgBox("Σφάλμα προκλήθηκε στην προσπάθεια ανάκτησης του χαμένου κωδικού.")
         End Try
     End Sub

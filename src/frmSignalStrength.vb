@@ -93,8 +93,9 @@ Public Class frmSignalStrength
             Next
 
             Try
-                ' A value outside the bar's range throws, and the catch shows it as no signal.
-                ProgressBar1.Value = CInt(sumPercentageCalc / 10)
+                ' A rise of more than 14 is still full signal. A value below the bar's range throws,
+                ' and the catch shows it as no signal.
+                ProgressBar1.Value = Math.Min(CInt(sumPercentageCalc / 10), 100)
 
             Catch ex As Exception
 

@@ -19,12 +19,12 @@ Module mdlCommPort
 
 
     ''' <summary>
-    ''' Drains the port one byte at a time until Read returns -1, keeping bytes 1 to 255 and
-    ''' dropping zeros. The timer is stopped while draining and stays disabled after an error.
+    ''' Drains the port one byte at a time until Read returns -1, adding bytes 1 to 255 to tmpSTR
+    ''' (which userCommand empties) and dropping zeros. The timer is stopped while draining and
+    ''' stays disabled after an error.
     ''' </summary>
     Private Sub TimerReadCommPort_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles TimerReadCommPort.Elapsed
 
-        tmpSTR = ""
         Try
             TimerReadCommPort.Stop()
             While m_CommPort.Read(1) <> -1

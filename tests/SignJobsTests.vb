@@ -59,10 +59,16 @@ Public Class SignJobsTests
         Dim main As LEDCross.frmMain = Ui.StartMain()
         Ui.OnShown(Of LEDCross.frmSettingDevice)(Sub(f)
                                                     Ui.Raise(f, "lblForgotPassword_Click")
+                                                    ' A sign that does not answer: the port is closed again.
+                                                    LEDCross.frmMain.device.Address = "05"
+                                                    Ui.Raise(f, "lblForgotPassword_Click")
+                                                    LEDCross.frmMain.device.Address = "01"
                                                     f.btnCancel.PerformClick()
                                                 End Sub)
         main.DeviceToolStripMenuItem.PerformClick()
         Assert.Contains(Ui.Messages, Function(m) m.Contains("Σειριακό Κλειδί: - KEY-4711 -"))
+        Assert.Contains("Σφάλμα προκλήθηκε στην προσπάθεια ανάκτησης του χαμένου κωδικού.", Ui.Messages)
+        Assert.Null(Ui.Field(LEDCross.mdlCommPort.m_CommPort, "mPort"))
     End Sub
 
     <Fact>
@@ -107,10 +113,15 @@ Public Class SignJobsTests
     <Fact>
     Public Sub BrightnessIsSetAndReadBack()
         If Ui.Delegated(Me) Then Return
-        Ui.StartSign()
+        Ui.StartSign("2")
+        LEDCross.My.Settings.NoOfDevices = 2
         Dim main As LEDCross.frmMain = Ui.StartMain()
+        ' Sign 2 was left at level 0, which the dialog cannot show.
+        IO.File.WriteAllText(IO.Path.Combine(Ui.Folder, "COM1"), Chr(1) & "Z02" & Chr(2) & "E%00,00" & Chr(4))
+        Ui.SignSaid("[02] brightness manual, level 0")
         Dim manual As String = "", automatic As String = ""
         Ui.OnShown(Of LEDCross.frmBrightness)(Sub(f)
+                                                 f.ComboBoxSelectDevice.Text = "1"
                                                  f.TrackBarManualBrightnessLevel.Value = 5
                                                  f.btnSetBrightness.PerformClick()
                                                  f.TrackBarManualBrightnessLevel.Value = 1
@@ -123,12 +134,16 @@ Public Class SignJobsTests
                                                  f.RadioButtonManual.Checked = True
                                                  f.btnRefresh.PerformClick()
                                                  automatic = f.RadioButtonAutomatic.Checked & " " & f.TrackBarAutoMinLevel.Value & " " & f.TrackBarAutoMaxLevel.Value
+                                                 f.ComboBoxSelectDevice.Text = "2"
+                                                 f.btnRefresh.PerformClick()
                                                  f.btnClose.PerformClick()
                                              End Sub)
         main.SetToolStripMenuItem.PerformClick()
         Assert.Equal("True 5", manual)
         Assert.Equal("True 3 12", automatic)
         Ui.SignSaid("[01] brightness automatic")
+        Ui.SignSaid("[02] PC -> P0")
+        Assert.Equal("01", LEDCross.frmMain.device.Address)
     End Sub
 
     <Fact>
@@ -139,6 +154,10 @@ Public Class SignJobsTests
         Dim logins As Integer = Ui.SignLog().Split(New String() {"PO00000000 -> P1"}, StringSplitOptions.None).Length
         main.ToolStripMenuItemResetDevice.PerformClick()
         Assert.Equal(logins + 1, Ui.SignLog().Split(New String() {"PO00000000 -> P1"}, StringSplitOptions.None).Length)
+        ' A second sign that does not answer ends the reset on the first sign's address.
+        LEDCross.frmMain.device.No = 2
+        main.ToolStripMenuItemResetDevice.PerformClick()
+        Assert.Equal("01", LEDCross.frmMain.device.Address)
     End Sub
 
     <Fact>
