@@ -287,11 +287,11 @@ Partial Public Class frmMain
             ' entry starts after 51 ticks.
             iiPreviewerScenarioCycleTime += 100
 
-            ' A duration of 0 means the entry stays up indefinitely. The value written back into
-            ' the stored entry is Integer.MaxValue. CLng is needed because Integer.MaxValue * 1000
-            ' would overflow an Integer.
-            If Anim.duration = 0 Then Anim.duration = Integer.MaxValue
-            If iiPreviewerScenarioCycleTime > CLng(Anim.duration) * 1000 Then
+            ' A duration of 0 means the entry stays up indefinitely, as Integer.MaxValue seconds;
+            ' the stored entry keeps its 0. CLng is needed because Integer.MaxValue * 1000 would
+            ' overflow an Integer.
+            Dim shownFor As Integer = If(Anim.duration = 0, Integer.MaxValue, Anim.duration)
+            If iiPreviewerScenarioCycleTime > CLng(shownFor) * 1000 Then
                 iiPreviewerScenario += 1
                 iiPreviewerScenarioCycleTime = 0
             End If
@@ -522,13 +522,16 @@ Partial Public Class frmMain
                 Dim sItem As Integer = ListViewScenarioOpen.SelectedIndices(0)
                 Dim anim As clsSelectedAnim = MMDLsOpen(sItem)
                 ComboBoxAnimationLibrary.SelectedIndex = anim.animIndex
-                ' Font, template, text and frame are restored only for the custom text entry.
+                ' Font, template, text, frame and flashing are restored only for the custom text
+                ' entry.
                 If ComboBoxAnimationLibrary.SelectedIndex = 0 Then
                     ComboBoxFont.SelectedIndex = anim.FontIndex
                     ComboBoxTemplate.SelectedIndex = anim.TemplateIndex
                     TextBoxLine1.Text = anim.line1Data
                     TextBoxLine2.Text = anim.line2Data
                     CheckBoxBlueFrame.Checked = anim.BlueFrame
+                    CheckBoxFlashing.Checked = anim.line1Flashing
+                    CheckBox1.Checked = anim.line2Flashing
                 End If
                 NumericUpDownDuration.Value = anim.duration
                 ' Locking the library combo keeps an update from changing the entry's type.
@@ -626,6 +629,8 @@ Partial Public Class frmMain
                     TextBoxLine1.Text = anim.line1Data
                     TextBoxLine2.Text = anim.line2Data
                     CheckBoxBlueFrame.Checked = anim.BlueFrame
+                    CheckBoxFlashing.Checked = anim.line1Flashing
+                    CheckBox1.Checked = anim.line2Flashing
                 End If
                 NumericUpDownDuration.Value = anim.duration
                 ComboBoxAnimationLibrary.Enabled = False

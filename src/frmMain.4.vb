@@ -110,13 +110,16 @@ Partial Public Class frmMain
                 newx = MMDLsOnDuty(ix)
 
                 ComboBoxAnimationLibrary.SelectedIndex = newx.animIndex
-                ' Font, template, text lines and frame are restored only for library entry 0.
+                ' Font, template, text lines, frame and flashing are restored only for library
+                ' entry 0.
                 If ComboBoxAnimationLibrary.SelectedIndex = 0 Then
                     ComboBoxFont.SelectedIndex = newx.FontIndex
                     ComboBoxTemplate.SelectedIndex = newx.TemplateIndex
                     TextBoxLine1.Text = newx.line1Data
                     TextBoxLine2.Text = newx.line2Data
                     CheckBoxBlueFrame.Checked = newx.BlueFrame
+                    CheckBoxFlashing.Checked = newx.line1Flashing
+                    CheckBox1.Checked = newx.line2Flashing
                 End If
                 NumericUpDownDuration.Value = newx.duration
                 ComboBoxAnimationLibrary.Enabled = False
@@ -172,15 +175,17 @@ Partial Public Class frmMain
 
         myFileStream = File.OpenRead(path + "\" + fileName + ".tmp")
 
-        Dim desszr As clsToSerialize = CType(serializer.Deserialize(myFileStream), clsToSerialize)
-        animationFile = desszr.Ser_animationFile
-        animationFile_small = desszr.Ser_animationFile_small
-        MMDLsOpen = desszr.Ser_MMDLsOpen
-        MMDLsClosed = desszr.Ser_MMDLsClosed
-        MMDLsOnDuty = desszr.Ser_MMDLsOnDuty
-
-        ' Close the file.
-        myFileStream.Close()
+        Try
+            Dim desszr As clsToSerialize = CType(serializer.Deserialize(myFileStream), clsToSerialize)
+            animationFile = desszr.Ser_animationFile
+            animationFile_small = desszr.Ser_animationFile_small
+            MMDLsOpen = desszr.Ser_MMDLsOpen
+            MMDLsClosed = desszr.Ser_MMDLsClosed
+            MMDLsOnDuty = desszr.Ser_MMDLsOnDuty
+        Finally
+            ' Close the file, also when it cannot be read.
+            myFileStream.Close()
+        End Try
 
     End Sub
 
@@ -191,17 +196,16 @@ Partial Public Class frmMain
 
             Case 1
                 Try
-                    ' String.Replace throws when SelectedText is empty, so with no selection the
-                    ' catch inserts the tag at the caret. Replace changes every occurrence of the
-                    ' selected text, not only the selected one.
-                    Me.TextBoxLine1.Text = TextBoxLine1.Text.Replace(TextBoxLine1.SelectedText, "#TIME#")
+                    ' The tag takes the place of the selected text only, or goes in at the caret
+                    ' when nothing is selected.
+                    Me.TextBoxLine1.Text = TextBoxLine1.Text.Remove(TextBoxLine1.SelectionStart, TextBoxLine1.SelectionLength).Insert(TextBoxLine1.SelectionStart, "#TIME#")
                 Catch ex As Exception
                     Me.TextBoxLine1.Text = TextBoxLine1.Text.Insert(TextBoxLine1.SelectionStart, "#TIME#")
                 End Try
 
             Case 2
                 Try
-                    Me.TextBoxLine2.Text = TextBoxLine2.Text.Replace(TextBoxLine2.SelectedText, "#TIME#")
+                    Me.TextBoxLine2.Text = TextBoxLine2.Text.Remove(TextBoxLine2.SelectionStart, TextBoxLine2.SelectionLength).Insert(TextBoxLine2.SelectionStart, "#TIME#")
                 Catch ex As Exception
                     Me.TextBoxLine2.Text = TextBoxLine2.Text.Insert(TextBoxLine2.SelectionStart, "#TIME#")
                 End Try
@@ -216,14 +220,14 @@ Partial Public Class frmMain
 
             Case 1
                 Try
-                    Me.TextBoxLine1.Text = TextBoxLine1.Text.Replace(TextBoxLine1.SelectedText, "#DATE#")
+                    Me.TextBoxLine1.Text = TextBoxLine1.Text.Remove(TextBoxLine1.SelectionStart, TextBoxLine1.SelectionLength).Insert(TextBoxLine1.SelectionStart, "#DATE#")
                 Catch ex As Exception
                     Me.TextBoxLine1.Text = TextBoxLine1.Text.Insert(TextBoxLine1.SelectionStart, "#DATE#")
                 End Try
 
             Case 2
                 Try
-                    Me.TextBoxLine2.Text = TextBoxLine2.Text.Replace(TextBoxLine2.SelectedText, "#DATE#")
+                    Me.TextBoxLine2.Text = TextBoxLine2.Text.Remove(TextBoxLine2.SelectionStart, TextBoxLine2.SelectionLength).Insert(TextBoxLine2.SelectionStart, "#DATE#")
                 Catch ex As Exception
                     Me.TextBoxLine2.Text = TextBoxLine2.Text.Insert(TextBoxLine2.SelectionStart, "#DATE#")
                 End Try
@@ -236,14 +240,14 @@ Partial Public Class frmMain
 
             Case 1
                 Try
-                    Me.TextBoxLine1.Text = TextBoxLine1.Text.Replace(TextBoxLine1.SelectedText, "#TEMP#")
+                    Me.TextBoxLine1.Text = TextBoxLine1.Text.Remove(TextBoxLine1.SelectionStart, TextBoxLine1.SelectionLength).Insert(TextBoxLine1.SelectionStart, "#TEMP#")
                 Catch ex As Exception
                     Me.TextBoxLine1.Text = TextBoxLine1.Text.Insert(TextBoxLine1.SelectionStart, "#TEMP#")
                 End Try
 
             Case 2
                 Try
-                    Me.TextBoxLine2.Text = TextBoxLine2.Text.Replace(TextBoxLine2.SelectedText, "#TEMP#")
+                    Me.TextBoxLine2.Text = TextBoxLine2.Text.Remove(TextBoxLine2.SelectionStart, TextBoxLine2.SelectionLength).Insert(TextBoxLine2.SelectionStart, "#TEMP#")
                 Catch ex As Exception
                     Me.TextBoxLine2.Text = TextBoxLine2.Text.Insert(TextBoxLine2.SelectionStart, "#TEMP#")
                 End Try
@@ -502,10 +506,10 @@ Partial Public Class frmMain
                 Me.Cursor = Cursors.Default
                 MsgBox("Επιτυχής εισαγωγή νέου κινούμενου γραφικού στη βιβλιοθήκη", _
                 MsgBoxStyle.Information)
-                MsgBox(e.ToString, MsgBoxStyle.Critical, "Error correction")
             End If
 
         Catch ex As Exception
+            device.justCloseCommunication()
             Me.Cursor = Cursors.Default
             MsgBox("Σφάλμα στην εισαγωγή νέου κινούμενου γραφικού στη βιβλιοθήκη!", _
             MsgBoxStyle.Exclamation)
@@ -554,7 +558,7 @@ Partial Public Class frmMain
         iiPreviewerScenario = 0
         iiPreviewerScenarioCycleTime = 0
         Me.TimerPreviewScenario.Enabled = Me.CheckBoxPreviewScenarioOnDuty.Checked
-        Me.TmrPreview.Enabled = Me.CheckBoxPreviewScenarioOpen.Checked
+        Me.TmrPreview.Enabled = Me.CheckBoxPreviewScenarioOnDuty.Checked
         Me.PictureBoxAnimationPreview.Image = Nothing
         animationFileToPreview = Nothing
 
@@ -569,7 +573,7 @@ Partial Public Class frmMain
         iiPreviewerScenario = 0
         iiPreviewerScenarioCycleTime = 0
         Me.TimerPreviewScenario.Enabled = Me.CheckBoxPreviewScenarioClosed.Checked
-        Me.TmrPreview.Enabled = Me.CheckBoxPreviewScenarioOpen.Checked
+        Me.TmrPreview.Enabled = Me.CheckBoxPreviewScenarioClosed.Checked
         Me.PictureBoxAnimationPreview.Image = Nothing
         animationFileToPreview = Nothing
 
@@ -643,6 +647,7 @@ Partial Public Class frmMain
 
         TmrPreview.Stop()
         sender1.ShowDialog()
+        sender1.Dispose()
         TmrPreview.Start()
         ' The address is restored after the dialog, so any change made to it during the dialog is
         ' undone.

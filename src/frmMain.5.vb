@@ -37,7 +37,9 @@ Partial Public Class frmMain
             Else
                 deleteTxtBox.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\Animations\Animations_Small.ini", System.Text.Encoding.Default)
                 oneLine = deleteTxtBox.Lines(ComboBoxTemplate.SelectedIndex - 1)
-                deleteTxtBox.Text = deleteTxtBox.Text.Replace(oneLine + vbCrLf, "")
+                Dim lines As New ArrayList(Split(deleteTxtBox.Text, vbCrLf))
+                lines.Remove(oneLine)
+                deleteTxtBox.Text = Join(lines.ToArray(), vbCrLf)
                 My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\Animations\Animations_Small.ini", deleteTxtBox.Text, False)
                 loadAnimationFiles_small()
                 animationFile_small(ComboBoxTemplate.SelectedIndex - 1) = Nothing
@@ -45,8 +47,11 @@ Partial Public Class frmMain
         Else            'large animation
             deleteTxtBox.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\Animations\Animations.ini", System.Text.Encoding.Default)
             oneLine = deleteTxtBox.Lines(ComboBoxAnimationLibrary.SelectedIndex - 1)
-            ' The line goes with its break: a blank line ends loadAnimationFiles' parse.
-            deleteTxtBox.Text = deleteTxtBox.Text.Replace(oneLine + vbCrLf, "")
+            ' That whole line goes with its break, and no other: a blank line ends
+            ' loadAnimationFiles' parse.
+            Dim lines As New ArrayList(Split(deleteTxtBox.Text, vbCrLf))
+            lines.Remove(oneLine)
+            deleteTxtBox.Text = Join(lines.ToArray(), vbCrLf)
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\Animations\Animations.ini", deleteTxtBox.Text, False)
             Call loadAnimationFiles()
             animationFile(ComboBoxAnimationLibrary.SelectedIndex - 1) = Nothing

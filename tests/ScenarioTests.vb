@@ -85,6 +85,12 @@ Public Class ScenarioTests
         Dim entry As String = CType(Scenario(main, "MMDLsOpen")(0), LEDCross.clsSelectedAnim).buildMMDL()
         Assert.Contains("[f51,99,48,3,1,4GOOD DAY]", entry)
         Assert.Contains("[f51,99,48,3,2,3%H%%%M]", entry)
+        ' A tag takes the place of the selected word only.
+        main.TextBoxLine1.Text = "DAY BY DAY"
+        main.TextBoxLine1.Focus()
+        main.TextBoxLine1.Select(7, 3)
+        main.btnDate1.PerformClick()
+        Assert.Equal("DAY BY #DATE#", main.TextBoxLine1.Text)
         For Each refused As String() In {New String() {"[GOOD]", "[αγκύλες]"}, New String() {"A\B", "ανάποδη κάθετο"}, New String() {New String("A"c, 121), "120 χαρακτήρες"}}
             main.TextBoxLine1.Text = refused(0)
             main.ButtonAdd.PerformClick()
@@ -132,6 +138,7 @@ Public Class ScenarioTests
             ' Preview cycles the entries: the second (Κύλιση φωτός) comes after the first second.
             Dim preview As CheckBox = CType(Ui.Field(main, "_CheckBoxPreviewScenario" & tab), CheckBox)
             preview.Checked = True
+            Assert.True(main.TmrPreview.Enabled)
             Ui.WaitFor(Function() main.animationFileToPreview IsNot Nothing AndAlso main.animationFileToPreview.Description = "Κύλιση φωτός", 10)
             preview.Checked = False
             Pick(list, 0)
@@ -139,6 +146,15 @@ Public Class ScenarioTests
             Assert.Equal("5,3", order())
             click("RemoveAll")
             Assert.Equal("", order())
+            ' A text entry brings its flashing lines back into the editor.
+            ChooseText(main, "A", "B")
+            main.CheckBox1.Checked = True
+            main.ButtonAdd.PerformClick()
+            main.CheckBox1.Checked = False
+            Pick(list, 0)
+            Assert.True(main.CheckBox1.Checked)
+            main.btnCancel.PerformClick()
+            click("RemoveAll")
         Next
     End Sub
 
@@ -244,6 +260,7 @@ Public Class ScenarioTests
                                              End Sub)
         main.AddNewAnimationFileToolStripMenuItem.PerformClick()
         Assert.Contains("Επιτυχής εισαγωγή νέου κινούμενου γραφικού στη βιβλιοθήκη", Ui.Messages)
+        Assert.DoesNotContain("System.EventArgs", Ui.Messages)
         Assert.Equal(File.ReadAllBytes(picked), File.ReadAllBytes(Path.Combine(Ui.Folder, "Animations", "Anim3.cadf")))
         Assert.Contains("Anim3=Φάρος.cadf", File.ReadAllText(Path.Combine(Ui.Folder, "Animations", "Animations.ini")))
         Assert.Equal("Φάρος", main.ComboBoxAnimationLibrary.Items(3))
