@@ -71,7 +71,7 @@
                             usedColors.Add(pixelColor)
                             ' With a threshold of 0, only an exact palette colour stops the search
                             ' early.
-                            pixelHex = convertToNearestColor(pixelColor, clrHex).ToString
+                            pixelHex = convertToNearestColor(pixelColor, clrHex)
                             colorNamesList.Add(pixelHex)
                         End If
                         Dim j As Integer
@@ -263,7 +263,7 @@
     ''' </summary>
     Private Function SaveAsCrossFile(ByVal frame As Bitmap, ByVal zoom As Integer) As Bitmap
         Dim CrossBitmap As New Bitmap(48 * zoom, 48 * zoom)
-        Dim _3000_3X16 As Bitmap = New Bitmap(48, 48)
+        Dim _3000_3X16 As Bitmap
         Dim X As Integer
         Dim Y As Integer
         Dim w As Integer
@@ -334,6 +334,8 @@
 
             Next
         Next
+        ' Each read of a resource gives a new mask bitmap, so this one is released here.
+        _3000_3X16.Dispose()
         SaveAsCrossFile = CrossBitmap
     End Function
     ''' <summary>

@@ -87,7 +87,7 @@ Public Class clsGraphic
                     ' Catch returns the image drawn so far.
                     If strBit.Length < (bitMatrix.Height * bitMatrix.Width) And zoom = 1 Then
 
-                        For r As Short = strBit.Length To (bitMatrix.Height * bitMatrix.Width)
+                        For r As Integer = strBit.Length To (bitMatrix.Height * bitMatrix.Width)
 
                             strBit = strBit & "0"
                         Next
@@ -235,7 +235,7 @@ Public Class clsGraphic
 
                     If strBit.Length < (bitMatrix.Height * bitMatrix.Width * 2) And zoom = 1 Then
 
-                        For r As Short = strBit.Length To (bitMatrix.Height * bitMatrix.Width)
+                        For r As Integer = strBit.Length To (bitMatrix.Height * bitMatrix.Width * 2)
 
                             strBit = strBit & "0"
                         Next
