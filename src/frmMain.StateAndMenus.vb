@@ -1,8 +1,6 @@
-Imports sscsms
 Imports System.IO.Ports
 Imports System.Text
 Imports System.Threading
-Imports LCD
 Imports System.Runtime.Serialization.Formatters.Binary
 
 Partial Public Class frmMain
