@@ -34,29 +34,22 @@
                 Select Case curFrame.graphicType
                     Case 4
                     Case 1
-                        Dim white As Boolean = False
-                        Dim clrHex As Integer
                         Dim mHex1 As String = curFrameBitmap.GetPixel(xBmp, yBmp).ToString
                         Dim colorValue As String = "Color [A=255, R=0, G=0, B=0]"
                         Dim r As Int16 = mHex1.Substring(mHex1.IndexOf("R=") + 2, mHex1.IndexOf(",", mHex1.IndexOf("R=") + 2) - (mHex1.IndexOf("R=") + 2))
                         Dim g As Int16 = mHex1.Substring(mHex1.IndexOf("G=") + 2, mHex1.IndexOf(",", mHex1.IndexOf("G=") + 2) - (mHex1.IndexOf("G=") + 2))
                         Dim b As Int16 = mHex1.Substring(mHex1.IndexOf("B=") + 2, mHex1.IndexOf("]", mHex1.IndexOf("B=") + 2) - (mHex1.IndexOf("B=") + 2))
-                        clrHex = 0
                         mHex1 = "Color [A=255, R=" & r & ", G=" & g & ", B=" & b & "]"
                         ' Alpha is dropped by rebuilding the text with A=255, so only pure black
                         ' (R, G and B all 0) writes 0 and every other colour writes 1.
                         If mHex1 = colorValue Then curBmpHexData += "0" Else curBmpHexData += "1"
                         curFrame.graphicType = 1
                     Case 2
-                        Dim white As Boolean = False
-                        Dim clrHex As Integer
-                        clrHex = 0
                         Dim PixelColor As Color = curFrameBitmap.GetPixel(xBmp, yBmp)
                         'convert the G component into a byte
                         curBmpHexData = curBmpHexData & DecToBin(PixelColor.G, 8)
                         curFrame.graphicType = 2
                     Case 3
-                        Dim white As Boolean = False
                         Dim clrHex As Integer
                         clrHex = 0
                         Dim colorListIndex As Integer
@@ -94,8 +87,7 @@
         ' significant first. For example, "1011" gives 8+0+2+1 = 11, written "B".
         For ii = 0 To curBmpHexData.Length - 1 Step 4
             Try
-                Dim test As Object = CInt("&H" & curBmpHexData(ii).ToString) * 8 + CInt("&H" & curBmpHexData(ii + 1).ToString) * 4 + CInt("&H" & curBmpHexData(ii + 2).ToString) * 2 + CInt("&H" & curBmpHexData(ii + 3).ToString)
-                bmpHexData = bmpHexData & Hex(test)
+                bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpHexData(ii).ToString) * 8 + CInt("&H" & curBmpHexData(ii + 1).ToString) * 4 + CInt("&H" & curBmpHexData(ii + 2).ToString) * 2 + CInt("&H" & curBmpHexData(ii + 3).ToString))
             Catch ex As Exception
                 Try
                     bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpHexData(ii).ToString) * 8 + CInt("&H" & curBmpHexData(ii + 1).ToString) * 4 + CInt("&H" & curBmpHexData(ii + 2).ToString) * 2)
@@ -135,12 +127,12 @@
         For i = 0 To ColorArray.Count - 1
             Try
                 tmpColor = ColorArray(i).getCustomColor
-                rr = tmpColor.R.ToString
-                gg = tmpColor.G.ToString
-                bb = tmpColor.B.ToString
-                diffR = clr.R.ToString
-                diffG = clr.G.ToString
-                diffB = clr.B.ToString
+                rr = tmpColor.R
+                gg = tmpColor.G
+                bb = tmpColor.B
+                diffR = clr.R
+                diffG = clr.G
+                diffB = clr.B
                 currentDiff = ((diffR - rr) * (diffR - rr)) + ((diffG - gg) * (diffG - gg)) + ((diffB - bb) * (diffB - bb))
                 If currentDiff <= threshold Then
                     colorName = ColorArray(i).getCustomColorName
@@ -196,7 +188,6 @@
             tmpStringValue = tmpStringValue & convHex(Hex(byteArray(i)), 2)
         Next
         fileStringValue = tmpStringValue
-        Dim endianStr As String = ""
 
         Dim fileFramesCount As Integer
         Dim frameStart As Integer
@@ -399,7 +390,7 @@
     ''' </summary>
     Public Function convHex(ByVal val As String, ByVal dig As Integer) As String
         Try
-            While val.Length.ToString < dig
+            While val.Length < dig
                 val = "0" & val
             End While
             convHex = val

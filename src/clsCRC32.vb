@@ -6,13 +6,11 @@ Option Explicit On
 ''' </summary>
 Public Class clsCRC32
     Private crc32Table() As Integer
-    Private Const BUFFER_SIZE As Integer = 1024
 
 
     Public Function GetCrc32(ByVal bufferForCRC() As Byte) As Integer
         Dim crc32Result As Integer
         Dim i As Integer
-        Dim buffer(BUFFER_SIZE) As Byte
         Dim readSize As Integer
 
         ' The result depends on this fixed starting value, so two checksums only match if both
@@ -26,10 +24,10 @@ Public Class clsCRC32
 
             ' And binds before Xor, and the arithmetic shift copies the sign bit, so the mask
             ' keeps the index in 0 to 255.
-            nLookupIndex = CInt(crc32Result >> 24 And 255 Xor bufferForCRC(i))
+            nLookupIndex = crc32Result >> 24 And 255 Xor bufferForCRC(i)
             ' An Integer shift drops the bits that leave the top, so this never overflows.
-            crc32Result = CInt(crc32Result << 8)
-            crc32Result = CInt(crc32Result Xor crc32Table(nLookupIndex))
+            crc32Result = crc32Result << 8
+            crc32Result = crc32Result Xor crc32Table(nLookupIndex)
         Next
 
         GetCrc32 = crc32Result
@@ -48,16 +46,16 @@ Public Class clsCRC32
         For i = 0 To 255
             dwCrc = i
 
-            dwCrc = CInt(dwCrc << 24)
+            dwCrc = dwCrc << 24
 
             For j = 0 To 7
                 ' &H80000000 is the Integer sign bit, so this tests the top bit before it is
                 ' shifted out.
                 If dwCrc And &H80000000 Then
-                    dwCrc = CInt(dwCrc << 1)
-                    dwCrc = CInt(dwCrc Xor dwPolynomial)
+                    dwCrc = dwCrc << 1
+                    dwCrc = dwCrc Xor dwPolynomial
                 Else
-                    dwCrc = CInt(dwCrc << 1)
+                    dwCrc = dwCrc << 1
                 End If
             Next
 

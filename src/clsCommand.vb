@@ -52,7 +52,7 @@ Public Class clsCommand
                         ' 450 characters gives Floor(449/200) = 2, so blocks 1 and 2 hold 200
                         ' characters each and block 3 holds the last 50. Data of 200 characters or
                         ' fewer gives 0, and so does empty data, since Floor(-1/200) = -1.
-                        numBloc = Math.Floor(CDbl(datalen.ToString - 1) / 200) ' start to compute no of segments
+                        numBloc = Math.Floor((datalen - 1) / 200) ' start to compute no of segments
 
                         If numBloc <= 0 Then  ' if data <200 characters
                             numBloc = 0
@@ -89,7 +89,7 @@ Public Class clsCommand
                 Dim datalen As Integer = DataField.Length ' get data field length
                 ' This is the same split with 400-character blocks. For example, 800 characters
                 ' gives Floor(799/400) = 1 full block plus a last block of 400.
-                numBloc = Math.Floor(CDbl(datalen.ToString - 1) / 400) ' start to compute no of segments
+                numBloc = Math.Floor((datalen - 1) / 400) ' start to compute no of segments
 
                 If numBloc <= 0 Then  ' if data <400 characters
                     numBloc = 0
@@ -382,11 +382,9 @@ Public Class clsCommand
         Try
             ' Padding is added on the left only, so convHex("A", 4) gives "000A". Input that is
             ' already dig characters or longer comes back unchanged, so convHex("1FF", 2) gives
-            ' "1FF". The length is held as a string and compared numerically with dig.
-            Dim rlen As String = val.Length.ToString
-            While rlen < dig
+            ' "1FF".
+            While val.Length < dig
                 val = "0" + val
-                rlen = val.Length.ToString
             End While
             convHex = val
         Catch ex As Exception

@@ -9,25 +9,25 @@ Imports System.Threading
 Public Class clsDevice
 
     Public No As Integer = 1
-    Public ConnectionType As String = New String("Comm Port")
-    Public DeviceType As String = New String("All [Z]")
-    Public Description As String = New String("myDevice")
+    Public ConnectionType As String = "Comm Port"
+    Public DeviceType As String = "All [Z]"
+    Public Description As String = "myDevice"
     Public Password As String
     Public Openfor As String
-    Public PortNumber As String = New String("1")
-    Public DataBits As String = New String("8")
-    Public StopBits As String = New String("1")
-    Public Parity As String = New String("None")
+    Public PortNumber As String = "1"
+    Public DataBits As String = "8"
+    Public StopBits As String = "1"
+    Public Parity As String = "None"
     ''' <summary>
     ''' Parsed with CInt. It is the serial read timeout and also the starting budget of the
     ''' reply polling loops.
     ''' </summary>
-    Public Timeout As String = New String("500")
-    Public SecondaryTimeout As String = New String("50")
+    Public Timeout As String = "500"
+    Public SecondaryTimeout As String = "50"
     ''' <summary>
     ''' Two characters that go into every frame. testDeviceConnection reads them as hexadecimal.
     ''' </summary>
-    Public Address As String = New String("01")
+    Public Address As String = "01"
     Public passProtected As Boolean = False
     Public okFlag As Boolean = False
     Public updateflag As Boolean = False
@@ -102,7 +102,7 @@ Public Class clsDevice
                     Dim trys As Integer = 3
 
                     ' Login frame: SOH, "Z", address, STX, "PO", password, EOT.
-                    writePacket = New String(CType(Chr(1) & "Z" & Address & Chr(2) & "PO" & Password & Chr(4), String))
+                    writePacket = Chr(1) & "Z" & Address & Chr(2) & "PO" & Password & Chr(4)
                     Do
                         readPacket = readFromDevice(writePacket)
                         Thread.Sleep(gotoTimeout)
@@ -142,7 +142,7 @@ Public Class clsDevice
 
         Select Case ConnectionType
             Case Is = "Comm Port"
-                writePacket = New String(CType(Chr(1) & "Z" & Address & Chr(2) & "PC" & Chr(4), String))
+                writePacket = Chr(1) & "Z" & Address & Chr(2) & "PC" & Chr(4)
 
                 Dim trys As Integer = 5
 
@@ -251,7 +251,7 @@ Public Class clsDevice
 
         asdfg = calcCheckSum(command & pathAndFilename)
         ' Example: command "RN" with an empty path gives checksum "00A5".
-        writePacket = New String(CType(Chr(1) & "Z" & Address & Chr(2) & command & pathAndFilename & Chr(3) & convHex(CType(asdfg, String), 4) & Chr(4), String))
+        writePacket = Chr(1) & "Z" & Address & Chr(2) & command & pathAndFilename & Chr(3) & convHex(CType(asdfg, String), 4) & Chr(4)
 
         readPacket = ""
         T = False
@@ -327,7 +327,7 @@ Public Class clsDevice
                 gotoTimeout = 100
         End Select
         Thread.Sleep(gotoTimeout)
-        readPacket = New String(CType("", String))
+        readPacket = ""
 
         Select Case ConnectionType
             Case Is = "Comm Port"
@@ -356,7 +356,7 @@ Public Class clsDevice
                         Exit Do
                     Else
                         tmpCount = CInt(Timeout)
-                        readPacket = CType(readPacket & tmpInt, String)
+                        readPacket = readPacket & tmpInt
                     End If
                 Loop
 
@@ -391,9 +391,8 @@ Public Class clsDevice
                 tmp += buff(i)
             Next
 
-            ' Hex(2) and Hex(3) are "2" and "3". The + operator adds them numerically to the
-            ' Integer, so this adds 5.
-            tmp = CInt(tmp + Hex(2) + Hex(3))
+            ' STX is 2 and ETX is 3.
+            tmp = tmp + 2 + 3
 
             calcCheckSum = Hex(tmp)
 
@@ -411,7 +410,7 @@ Public Class clsDevice
     Public Function convHex(ByVal val As String, ByVal dig As Integer) As String
         Try
 
-            Do While val.Length.ToString < dig
+            Do While val.Length < dig
                 val = "0" & val
             Loop
             convHex = val
@@ -492,9 +491,9 @@ Public Class clsDevice
 
 
         ' Values are padded decimal, so hour 7 becomes "07".
-        tmpString1 = New String(CType(Chr(1) & "Z00" & Chr(2) & "SDT" & convHex(System.DateTime.Now.Hour, 2) & convHex(System.DateTime.Now.Minute, 2) & convHex(System.DateTime.Now.Second, 2) & Chr(4), String))
+        tmpString1 = Chr(1) & "Z00" & Chr(2) & "SDT" & convHex(System.DateTime.Now.Hour, 2) & convHex(System.DateTime.Now.Minute, 2) & convHex(System.DateTime.Now.Second, 2) & Chr(4)
         ' The day of week is one digit, 0 for Sunday through 6 for Saturday.
-        tmpString2 = New String(CType(Chr(1) & "Z00" & Chr(2) & "SDD" & convHex(System.DateTime.Now.Day, 2) & convHex(System.DateTime.Now.Month, 2) & convHex(System.DateTime.Now.Year, 4) & CStr(System.DateTime.Now.DayOfWeek) & Chr(4), String))
+        tmpString2 = Chr(1) & "Z00" & Chr(2) & "SDD" & convHex(System.DateTime.Now.Day, 2) & convHex(System.DateTime.Now.Month, 2) & convHex(System.DateTime.Now.Year, 4) & CStr(System.DateTime.Now.DayOfWeek) & Chr(4)
         daylightSavingsFlagChar = "1"
 
         Select Case frmMain.DaylightSavingTime
@@ -505,7 +504,7 @@ Public Class clsDevice
                 daylightSavingsFlagChar = "1"
         End Select
 
-        tmpString3 = New String(CType(Chr(1) & "Z00" & Chr(2) & "SDM" & daylightSavingsFlagChar & Chr(4), String))
+        tmpString3 = Chr(1) & "Z00" & Chr(2) & "SDM" & daylightSavingsFlagChar & Chr(4)
 
         Try
 
@@ -550,8 +549,8 @@ Public Class clsDevice
         Dim tmpString2 As String
 
         Try
-            tmpString1 = New String(CType(Chr(1) & "Z" & Address & Chr(2) & "SK1" & newPassword & Chr(4), String))
-            tmpString2 = New String(CType(Chr(1) & "Z" & Address & Chr(2) & "ES3" & Chr(4), String))
+            tmpString1 = Chr(1) & "Z" & Address & Chr(2) & "SK1" & newPassword & Chr(4)
+            tmpString2 = Chr(1) & "Z" & Address & Chr(2) & "ES3" & Chr(4)
             connectDevice()
             writeToDevice(tmpString1)
             Thread.Sleep(gotoTimeout)

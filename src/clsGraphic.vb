@@ -28,8 +28,6 @@ Public Class clsGraphic
                 Dim strBit As String
                 Dim a As Boolean = False
 
-                Dim wide As Integer
-                Dim high As Integer
                 Dim isWideChar As Integer = 0
                 Dim k As Integer = 0
                 ' Everything from Chr(1) or Chr(3) through the closing Chr(2) or Chr(4) is
@@ -46,14 +44,9 @@ Public Class clsGraphic
                     End If
                     If isWideChar = 0 Then
                         If Not a Then
-                            Dim x As Integer
-                            Dim _x As Object
-                            Dim _y As Object
                             ' Each remaining hex digit becomes four bits, most significant first,
                             ' so "A" gives "1010" and one digit covers four cells.
-                            _x = CInt("&H" & grph_Data(k))
-                            _y = DecToBin(_x, 4)
-                            strBit = strBit & _y
+                            strBit = strBit & DecToBin(CInt("&H" & grph_Data(k)), 4)
                         End If
                     Else
                         isWideChar = isWideChar - 1
@@ -63,17 +56,10 @@ Public Class clsGraphic
                     End If
                 Next
                 Dim b As Integer
-                Dim c As Short
                 Try
                     ' If no digit survived the filter, strBit is Nothing and the Length call below
                     ' throws, so a blank bitmap is returned.
                     bitMatrix = New Bitmap(Me.grph_Width * zoom, Me.grph_Height * zoom)
-
-                    Dim lenght As Integer = strBit.Length
-
-                    Dim col As Integer
-                    Dim te As Object = lenght
-
 
                     b = 0
                     Dim a2 As Short = 0
@@ -134,8 +120,6 @@ Public Class clsGraphic
             Case 2
                 Dim bitMatrix As Bitmap
                 Dim b As String = Me.grph_Data
-                Dim lenght As Integer
-                Dim te As Object
 
                 Dim i As Integer
                 Dim j As Integer
@@ -143,7 +127,6 @@ Public Class clsGraphic
                 Dim c As Short
                 Try
                     bitMatrix = New Bitmap(Me.grph_Width * zoom, Me.grph_Height * zoom)
-                    te = b.Length
                     i = 0
                     Dim a2 As Short = 0
                     If zoom > 1 Then a2 = 1
@@ -163,12 +146,7 @@ Public Class clsGraphic
                                         ' pixel, so that cell stays unset and drawing goes on.
                                         ' Unlike type 1, short data does not end the loop.
                                         Dim x As Integer = CInt("&H" & b(i) & b(i + 1))
-                                        Dim col1 As Color = New Color
-                                        Dim rr As Integer
-                                        Dim gg As Integer
-                                        Dim bb As Integer
-
-                                        col1 = Color.FromArgb(0, x, 0)
+                                        Dim col1 As Color = Color.FromArgb(0, x, 0)
                                         bitMatrix.SetPixel(k + row, j + col, col1)
                                     Catch ex As Exception
                                     End Try
@@ -194,8 +172,6 @@ Public Class clsGraphic
                 Dim strBit As String
                 Dim a As Boolean = False
 
-                Dim wide As Integer
-                Dim high As Integer
                 Dim isWideChar As Integer = 0
                 Dim k As Integer = 0
                 For k = 0 To Me.grph_Data.Length - 1
@@ -219,15 +195,8 @@ Public Class clsGraphic
                     End If
                 Next
                 Dim b As Integer
-                Dim c As Short
                 Try
                     bitMatrix = New Bitmap(Me.grph_Width * zoom, Me.grph_Height * zoom)
-
-                    Dim lenght As Integer = strBit.Length
-
-                    Dim col As Integer
-                    Dim te As Object = lenght
-
 
                     b = 0
                     Dim a2 As Short = 0

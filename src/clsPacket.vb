@@ -38,8 +38,7 @@ Public Class clsPacket
             CommandData.MemoryType = memType
             CommandData.filePath = path
             ' Creating checksum for command ...
-            Dim mList As New ArrayList
-            mList = CommandData.cmdWrite
+            Dim mList As ArrayList = CommandData.cmdWrite
             For i As Integer = 0 To mList.Count - 1
 
                 ' Checksum is a shared field, so each frame must be built right after its own
@@ -192,9 +191,7 @@ Public Class clsPacket
                 sm = sm + ByteArr(j)
             Next j
 
-            ' Hex(2) and Hex(3) are the strings "2" and "3". Integer plus String adds numerically
-            ' here, so this adds 5, not text.
-            sm = sm + Hex(2) + Hex(3)
+            sm = sm + Asc(STX) + Asc(ETX)
 
             ' The result has no leading zeros and no width limit. A sum above FFFF gives five or
             ' more digits.

@@ -9,8 +9,8 @@ Public Class frmBrightness
         RadioButtonManual.Checked = True
         ' With one sign, the selector is fixed to 1, so the address offset adds nothing.
         If My.Settings.NoOfDevices = 1 Then
-            Label3.Visible = (False)
-            ComboBoxSelectDevice.Visible = (False)
+            Label3.Visible = False
+            ComboBoxSelectDevice.Visible = False
             ComboBoxSelectDevice.Text = 1
         End If
         Try
@@ -25,8 +25,8 @@ Public Class frmBrightness
             ' padded to two digits. For example, base "01" and sign 3 give "03".
             frmMain.device.Address = frmMain.device.convHex(Hex(CInt("&H" & frmMain.device.Address) + CInt(ComboBoxSelectDevice.Text) - 1), 2)
             Dim manualStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "ES3" + Chr(4))
-            Dim commandStr As String = New String("")
-            Dim commandStr2 As String = New String("")
+            Dim commandStr As String = ""
+            Dim commandStr2 As String = ""
             If RadioButtonManual.Checked Then
                 ' The level is sent as two hex digits, so 12 becomes "0C".
                 commandStr = Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "E%" + convHex(Hex(TrackBarManualBrightnessLevel.Value), 2) + ",00" + Chr(4)
@@ -115,7 +115,7 @@ Public Class frmBrightness
         Try
             ' Pads the value on the left with zeros up to dig characters. A longer value is
             ' returned unchanged.
-            While val.Length.ToString < dig
+            While val.Length < dig
                 val = "0" + val
             End While
             Return val

@@ -106,7 +106,7 @@ Partial Public Class frmMain
 
         Me.Cursor = Cursors.WaitCursor
 
-        ButtonUploadScenarioOpen.Enabled = (TstDeviceConnected(True))
+        ButtonUploadScenarioOpen.Enabled = TstDeviceConnected(True)
 
         ' The clock is set only when the tag converts to True. An empty tag converts to False.
         If CBool(lblDeviceInfo.Tag) Then
@@ -387,7 +387,7 @@ Partial Public Class frmMain
                 ComboBoxTemplate.Visible = False
                 ' Setting -1 fires the template handler with index -2, which clears
                 ' animationFileToPreview and the preview image. The library file must therefore be
-                ' assigned after this line, at 375.
+                ' assigned after this line.
                 ComboBoxTemplate.SelectedIndex = -1
                 lblFont.Visible = False
                 lblTemplate.Visible = False
@@ -411,7 +411,7 @@ Partial Public Class frmMain
                 ' Suggested duration covers two play-throughs, rounded up. For example, 25 frames
                 ' at 10 fps gives 2.5 s × 2 = 5. A zero frame rate makes CDec overflow, and the
                 ' empty Catch leaves the old value.
-                NumericUpDownDuration.Value = CDec(Math.Ceiling((1 / CDbl(animationFileToPreview.frameRate) * CDbl(animationFileToPreview.framesCount) * CDbl(2))))
+                NumericUpDownDuration.Value = CDec(Math.Ceiling(1 / animationFileToPreview.frameRate * animationFileToPreview.framesCount * 2))
             Catch ex As Exception
             End Try
 
@@ -539,7 +539,7 @@ Partial Public Class frmMain
         Try
             ' Combo item k maps to slot k-1. Item 0, or a cleared selection (-1), gives a negative
             ' index, which throws and clears the preview.
-            animationFileToPreview = animationFile_small(CInt(ComboBoxTemplate.SelectedIndex - 1)) ' Select
+            animationFileToPreview = animationFile_small(ComboBoxTemplate.SelectedIndex - 1) ' Select
             iiPreviewer = 0
         Catch ex As Exception
             animationFileToPreview = Nothing

@@ -314,14 +314,13 @@ Partial Public Class frmMain
     Private Function calcTypecd(ByVal str As String) As String
         ' This returns the second-to-last character, e.g. "123" gives "2". Strings shorter than 2
         ' characters throw.
-        Dim typcd As String = str(str.Length - 2)
-        Return typcd
+        Return str(str.Length - 2)
     End Function
 
     'Convert Hex int to HEX string of specific digits ex. 1 -> (dig:2) -> "01"
     Public Function convHex(ByVal val As String, ByVal dig As Integer) As String
         Try
-            While CDbl(val.Length.ToString) < dig
+            While val.Length < dig
                 val = "0" & val
             End While
             Return val
@@ -380,9 +379,7 @@ Partial Public Class frmMain
         ' "0A" with No = 3 probes "0A", "0B" and "0C". The original address is restored after each
         ' probe.
         For j = 0 To device.No - 1
-            Dim str As String
             device.Address = convHex(Hex(CInt("&H" & original) + j), 2)
-            str = "" + Chr(1) + "Z" & device.Address & Chr(2) & "FC" & Chr(4) & ""
             If device.testDeviceConnection(noMessages) = True Then
                 count += 1
             End If
@@ -436,10 +433,10 @@ Partial Public Class frmMain
 #Region "OpeningMode"
     'Opening mode scenario
     Private Sub ButtonUpOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpOpen.Click
-        Dim b As Boolean = performUPOpen()
+        performUPOpen()
     End Sub
     Private Sub ButtonDownOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDownOpen.Click
-        Dim b As Boolean = performDOWNOpen()
+        performDOWNOpen()
     End Sub
     Private Sub ButtonTopOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTopOpen.Click
         Do While performUPOpen()
@@ -548,10 +545,10 @@ Partial Public Class frmMain
 
 #Region "ClosedMode"
     Private Sub ButtonUpClosed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpClosed.Click
-        Dim b As Boolean = performUPClosed()
+        performUPClosed()
     End Sub
     Private Sub ButtonDownClosed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDownClosed.Click
-        Dim b As Boolean = performDOWNClosed()
+        performDOWNClosed()
     End Sub
     Private Sub ButtonTopClosed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTopClosed.Click
         Do While performUPClosed()
@@ -646,10 +643,10 @@ Partial Public Class frmMain
 
 #Region "OnDutyMode"
     Private Sub ButtonUpOnDuty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpOnDuty.Click
-        Dim b As Boolean = performUPOnDuty()
+        performUPOnDuty()
     End Sub
     Private Sub ButtonDownOnDuty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDownOnDuty.Click
-        Dim b As Boolean = performDOWNOnDuty()
+        performDOWNOnDuty()
     End Sub
     Private Sub ButtonTopOnDuty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTopOnDuty.Click
         Do While performUPOnDuty()

@@ -28,7 +28,6 @@ Partial Public Class frmMain
     Private Sub removeAnim()
         Dim deleteTxtBox = New TextBox
         Dim oneLine As String
-        Dim newIndex As Integer
         deleteTxtBox.Multiline = True
         If ComboBoxAnimationLibrary.SelectedIndex = 0 Then
             If ComboBoxTemplate.SelectedIndex = 0 Then 'full Sized
@@ -54,7 +53,6 @@ Partial Public Class frmMain
             Call loadAnimationFiles()
             animationFile(ComboBoxAnimationLibrary.SelectedIndex - 1) = Nothing
         End If
-        newIndex = ComboBoxAnimationLibrary.SelectedIndex - 1
         ' The combos list the slots anew, as at start.
         While ComboBoxAnimationLibrary.Items.Count > 1
             ComboBoxAnimationLibrary.Items.RemoveAt(1)
@@ -107,8 +105,7 @@ Partial Public Class frmMain
     Private Sub ToolStripMenuItemResetDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemResetDevice.Click
         Dim baseStr As String = device.Address
         Dim ii As Short
-        Dim empty As String = New String("")
-        baseStr = device.Address
+        Dim empty As String = ""
 
         For ii = 0 To device.No - 1
             device.Address = convHex(Hex(CInt("&H" & baseStr) + ii), 2)

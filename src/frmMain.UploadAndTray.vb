@@ -9,9 +9,9 @@ Partial Public Class frmMain
     Private Sub ButtonRemoveAllOnDuty_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles ButtonRemoveAllOnDuty.Click
         Try
-            Dim Ni As Integer = MMDLsOnDuty.Count
+            Dim amount As Integer = MMDLsOnDuty.Count
             ' This empties the list and also works when it is already empty.
-            MMDLsOnDuty.RemoveRange(0, Ni)
+            MMDLsOnDuty.RemoveRange(0, amount)
             ' Update mode is left because the item being edited no longer exists.
             btnCancel_Click(New Object, New System.EventArgs())
             loadAnimationList(3)
@@ -267,8 +267,8 @@ Partial Public Class frmMain
             Dim j As Short
             For i = 1 To 100
                 If animationFile(i - 1) IsNot Nothing Then
-                    Dim str3 As String = New String(CType("" & Chr(1) & "Z00" & Chr(2) & "G" & Chr(82) _
-                                & "flash:\" & "G" & Chr(92) & CStr(i) & ".adf" & Chr(4), Char()))
+                    Dim str3 As String = Chr(1) & "Z00" & Chr(2) & "G" & Chr(82) _
+                                & "flash:\" & "G" & Chr(92) & CStr(i) & ".adf" & Chr(4)
                     Dim s2 As String = ""
                     ' With j starting at 2, the command is tried three times before the exception
                     ' is thrown.
@@ -336,9 +336,8 @@ Partial Public Class frmMain
         Dim response As String
         Dim RetriesNumber As Short
 
-        tmplt = New String(CType("", Char()))
         data = My.Computer.FileSystem.ReadAllBytes(path)
-        iChar = New String(CType("", Char()))
+        iChar = ""
         '------------
         'iChar holds the bytes of the file.
         '------------
@@ -346,17 +345,16 @@ Partial Public Class frmMain
         For i = 0 To data.Length - 1
             ' Each byte is turned into hex text with Hex, then passed through convHex with width
             ' 2. The frame carries text, not raw bytes.
-            iChar = iChar + convHex((Hex(data(i))), 2)
+            iChar = iChar + convHex(Hex(data(i)), 2)
         Next
-        strtemp = iChar
-        tmplt = pck.FrameCreationW(CShort("&H" & device.Address), calcTypecd(device.DeviceType), strtemp, _
+        tmplt = pck.FrameCreationW(CShort("&H" & device.Address), calcTypecd(device.DeviceType), iChar, _
         1, Chr(78), Chr(67), deviceFilePath)
 
         ' The "SP" command is written once before any packet. The "GP" command in Comm is what
         ' asks the device for the reply that is checked below.
-        ack = New String(CType(Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "SP" & Chr(4), Char()))
+        ack = Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "SP" & Chr(4)
 
-        Comm = New String(CType(Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "GP" & Chr(4), Char()))
+        Comm = Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "GP" & Chr(4)
 
         device.writeToDevice(ack)
         ' idSP is the counter expected in the next acknowledgement. It starts at 2, goes up by 2
@@ -368,9 +366,6 @@ Partial Public Class frmMain
         ' Over RF a packet is written in pieces of at most 240 characters.
         id = 240
         While tmplt.Length > 0 'split into command packets
-            chunk = New String(CType("", Char()))
-            command = New String(CType("", Char()))
-
             ' A packet runs up to and including the next Chr(4), so the frame built above must end
             ' each packet with that character.
             chunk = tmplt.Substring(0, tmplt.IndexOf(Chr(4)) + 1)

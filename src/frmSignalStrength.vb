@@ -22,7 +22,7 @@ Public Class frmSignalStrength
         If My.Settings.NoOfDevices = 1 Then
             Label3.Visible = False
             ComboBoxSelectDevice.Visible = False
-            ComboBoxSelectDevice.Text = CStr(1)
+            ComboBoxSelectDevice.Text = "1"
         End If
 
     End Sub

@@ -73,12 +73,10 @@ Module mdlCommPort
         Dim mybaudrate As Integer
 
 
-        Dim value As Boolean = True
-
         Try
             ' The first setting that is True picks the rate, so Bluetooth wins when both are set
             ' and neither means wired.
-            Select Case value
+            Select Case True
 
                 Case My.Settings.BTCommunication
                     mybaudrate = BT_BaudRate
@@ -120,10 +118,7 @@ Module mdlCommPort
         Try
             TimerReadCommPort.Enabled = True
 
-            Dim value As Boolean = True
-
-
-                Select Case value
+                Select Case True
 
                     Case My.Settings.BTCommunication
                         mybaudrate = BT_BaudRate
