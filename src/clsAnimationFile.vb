@@ -20,7 +20,7 @@
     ''' </summary>
     Public Function getBitmapInHex(ByVal frameNumber As Integer) As String
         'get the selected frame
-        Dim curBmpHexData As String = ""
+        Dim curBmpBits As String = ""
         Dim xBmp, yBmp As Integer
 
         Dim usedColors As New ArrayList
@@ -34,20 +34,20 @@
                 Select Case curFrame.graphicType
                     Case 4
                     Case 1
-                        Dim mHex1 As String = curFrameBitmap.GetPixel(xBmp, yBmp).ToString
+                        Dim pixelText As String = curFrameBitmap.GetPixel(xBmp, yBmp).ToString
                         Dim colorValue As String = "Color [A=255, R=0, G=0, B=0]"
-                        Dim r As Int16 = mHex1.Substring(mHex1.IndexOf("R=") + 2, mHex1.IndexOf(",", mHex1.IndexOf("R=") + 2) - (mHex1.IndexOf("R=") + 2))
-                        Dim g As Int16 = mHex1.Substring(mHex1.IndexOf("G=") + 2, mHex1.IndexOf(",", mHex1.IndexOf("G=") + 2) - (mHex1.IndexOf("G=") + 2))
-                        Dim b As Int16 = mHex1.Substring(mHex1.IndexOf("B=") + 2, mHex1.IndexOf("]", mHex1.IndexOf("B=") + 2) - (mHex1.IndexOf("B=") + 2))
-                        mHex1 = "Color [A=255, R=" & r & ", G=" & g & ", B=" & b & "]"
+                        Dim r As Int16 = pixelText.Substring(pixelText.IndexOf("R=") + 2, pixelText.IndexOf(",", pixelText.IndexOf("R=") + 2) - (pixelText.IndexOf("R=") + 2))
+                        Dim g As Int16 = pixelText.Substring(pixelText.IndexOf("G=") + 2, pixelText.IndexOf(",", pixelText.IndexOf("G=") + 2) - (pixelText.IndexOf("G=") + 2))
+                        Dim b As Int16 = pixelText.Substring(pixelText.IndexOf("B=") + 2, pixelText.IndexOf("]", pixelText.IndexOf("B=") + 2) - (pixelText.IndexOf("B=") + 2))
+                        pixelText = "Color [A=255, R=" & r & ", G=" & g & ", B=" & b & "]"
                         ' Alpha is dropped by rebuilding the text with A=255, so only pure black
                         ' (R, G and B all 0) writes 0 and every other colour writes 1.
-                        If mHex1 = colorValue Then curBmpHexData += "0" Else curBmpHexData += "1"
+                        If pixelText = colorValue Then curBmpBits += "0" Else curBmpBits += "1"
                         curFrame.graphicType = 1
                     Case 2
                         Dim PixelColor As Color = curFrameBitmap.GetPixel(xBmp, yBmp)
                         'convert the G component into a byte
-                        curBmpHexData = curBmpHexData & DecToBin(PixelColor.G, 8)
+                        curBmpBits = curBmpBits & DecToBin(PixelColor.G, 8)
                         curFrame.graphicType = 2
                     Case 3
                         Dim clrHex As Integer
@@ -76,27 +76,27 @@
                         Next
                         ' If no palette name matches, j ends at ColorArray.Count and that index is
                         ' written.
-                        curBmpHexData = curBmpHexData & DecToBin(j, 8)
+                        curBmpBits = curBmpBits & DecToBin(j, 8)
                         curFrame.graphicType = 3
                 End Select
             Next
         Next
 
         bmpHexData = ""
-        ' Each character of curBmpHexData is one bit, so four bits make one hex digit, most
+        ' Each character of curBmpBits is one bit, so four bits make one hex digit, most
         ' significant first. For example, "1011" gives 8+0+2+1 = 11, written "B".
-        For ii = 0 To curBmpHexData.Length - 1 Step 4
+        For ii = 0 To curBmpBits.Length - 1 Step 4
             Try
-                bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpHexData(ii).ToString) * 8 + CInt("&H" & curBmpHexData(ii + 1).ToString) * 4 + CInt("&H" & curBmpHexData(ii + 2).ToString) * 2 + CInt("&H" & curBmpHexData(ii + 3).ToString))
+                bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpBits(ii).ToString) * 8 + CInt("&H" & curBmpBits(ii + 1).ToString) * 4 + CInt("&H" & curBmpBits(ii + 2).ToString) * 2 + CInt("&H" & curBmpBits(ii + 3).ToString))
             Catch ex As Exception
                 Try
-                    bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpHexData(ii).ToString) * 8 + CInt("&H" & curBmpHexData(ii + 1).ToString) * 4 + CInt("&H" & curBmpHexData(ii + 2).ToString) * 2)
+                    bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpBits(ii).ToString) * 8 + CInt("&H" & curBmpBits(ii + 1).ToString) * 4 + CInt("&H" & curBmpBits(ii + 2).ToString) * 2)
                 Catch ex2 As Exception
                     Try
-                        bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpHexData(ii).ToString) * 8 + CInt("&H" & curBmpHexData(ii + 1).ToString) * 4)
+                        bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpBits(ii).ToString) * 8 + CInt("&H" & curBmpBits(ii + 1).ToString) * 4)
                     Catch ex3 As Exception
                         Try
-                            bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpHexData(ii).ToString) * 8)
+                            bmpHexData = bmpHexData & Hex(CInt("&H" & curBmpBits(ii).ToString) * 8)
                         Catch ex4 As Exception
                             If curFrame.graphicType = 1 Then bmpHexData = bmpHexData & "0"
                         End Try
@@ -193,23 +193,23 @@
         Dim frameStart As Integer
         Dim Tmpindex As Integer = 0
         'For Analysis Information
-        framesSize.Width = "&H" + reverseBigIndianHexString(fileStringValue.Substring(0, 4), 4)
-        framesSize.Height = "&H" + reverseBigIndianHexString(fileStringValue.Substring(4, 4), 4)
-        fileFrameRate = "&H" + reverseBigIndianHexString(fileStringValue.Substring(8, 4), 4)
-        fileFramesCount = "&H" + reverseBigIndianHexString(fileStringValue.Substring(12, 4), 4) ' Frames Count in this animation file
+        framesSize.Width = "&H" + reverseLittleEndianHexString(fileStringValue.Substring(0, 4), 4)
+        framesSize.Height = "&H" + reverseLittleEndianHexString(fileStringValue.Substring(4, 4), 4)
+        fileFrameRate = "&H" + reverseLittleEndianHexString(fileStringValue.Substring(8, 4), 4)
+        fileFramesCount = "&H" + reverseLittleEndianHexString(fileStringValue.Substring(12, 4), 4) ' Frames Count in this animation file
         fileStringValue = fileStringValue.Remove(0, 16)
         While fileStringValue.Length > 0
             ' Each frame table entry is 8 bytes: a 4-byte little-endian data offset, a 1-byte
             ' graphic type, a 2-byte time and one byte that is not read. A zero offset ends the
             ' table.
-            frameStart = CInt("&H" + reverseBigIndianHexString(fileStringValue.Substring(0, 8), 8))
+            frameStart = CInt("&H" + reverseLittleEndianHexString(fileStringValue.Substring(0, 8), 8))
             If frameStart = 0 Then Exit While
             Dim pFrame As New clsFrame
             'which frame index in the scene
             pFrame.frameIndex = Tmpindex
             pFrame.graphicType = fileStringValue.Substring(8, 2)
             ' The stored time is in steps of 15, so a stored 0x000A gives frameTime 150.
-            pFrame.frameTime = 15 * CInt("&H" + reverseBigIndianHexString(fileStringValue.Substring(10, 4), 4))
+            pFrame.frameTime = 15 * CInt("&H" + reverseLittleEndianHexString(fileStringValue.Substring(10, 4), 4))
             Dim tmpBitmap As New clsGraphic
             tmpBitmap.grph_Type = pFrame.graphicType
             tmpBitmap.grph_Width = framesSize.Width
@@ -218,10 +218,10 @@
             ' not the trimmed copy, and doubled for two hex characters per byte. Each pixel takes
             ' one byte, so a 10×8 frame takes 80 bytes.
             tmpBitmap.grph_Data = tmpStringValue.Substring(frameStart * 2, framesSize.Width * framesSize.Height * 2)
-            Dim myFileName = "48_G_BelteFen"
+            Dim enableDisableFeatures = "48_G_BelteFen"
             Dim zM As Int16
-            ' myFileName is fixed, so zM is always 4.
-            Select Case myFileName
+            ' enableDisableFeatures is fixed, so zM is always 4.
+            Select Case enableDisableFeatures
                 Case "36_BG"
                     zM = 5
                 Case "48_G"
@@ -254,24 +254,24 @@
     ''' </summary>
     Private Function SaveAsCrossFile(ByVal frame As Bitmap, ByVal zoom As Integer) As Bitmap
         Dim CrossBitmap As New Bitmap(48 * zoom, 48 * zoom)
-        Dim _3000_3X16 As Bitmap
+        Dim mask As Bitmap
         Dim X As Integer
         Dim Y As Integer
         Dim w As Integer
         ' The selector is a fixed literal, so only the _48_G_Mask branch ever runs.
         Select Case "48_G_BelteFen"
             Case "36_BG"
-                _3000_3X16 = My.Resources._36_BG_Mask
+                mask = My.Resources._36_BG_Mask
             Case "48_G"
-                _3000_3X16 = My.Resources._48_G_Mask
+                mask = My.Resources._48_G_Mask
             Case "48_G_Advance"
-                _3000_3X16 = My.Resources._48_G_Mask
+                mask = My.Resources._48_G_Mask
             Case "36_G"
-                _3000_3X16 = My.Resources._36_G_Mask
+                mask = My.Resources._36_G_Mask
             Case "48_G_Dravotra"
-                _3000_3X16 = My.Resources._48_G_Mask
+                mask = My.Resources._48_G_Mask
             Case "48_G_BelteFen"
-                _3000_3X16 = My.Resources._48_G_Mask
+                mask = My.Resources._48_G_Mask
         End Select
 
         w = 16
@@ -285,11 +285,11 @@
                 ' which output channel carries it. Cells where the mask has none of R, G or B at
                 ' 255 stay transparent.
                 mColor = frame.GetPixel(X, Y).G
-                If _3000_3X16.GetPixel(xX, yy).R = 255 Then
+                If mask.GetPixel(xX, yy).R = 255 Then
                     CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, mColor, 0, 0))
-                ElseIf _3000_3X16.GetPixel(xX, yy).G = 255 Then
+                ElseIf mask.GetPixel(xX, yy).G = 255 Then
                     CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, 0, mColor, 0))
-                ElseIf _3000_3X16.GetPixel(xX, yy).B = 255 Then
+                ElseIf mask.GetPixel(xX, yy).B = 255 Then
                     CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, 0, 0, mColor))
                 End If
 
@@ -300,11 +300,11 @@
                 Dim xX As Integer = Math.Floor(X / zoom)
                 Dim yy As Integer = Math.Floor(Y / zoom)
                 mColor = frame.GetPixel(X + (w * 3 * zoom), Y).G
-                If _3000_3X16.GetPixel(xX + (w * 3), yy).R = 255 Then
+                If mask.GetPixel(xX + (w * 3), yy).R = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y, Color.FromArgb(255, CInt(frame.GetPixel(X + (w * 3 * zoom), Y).G), 0, 0))
-                ElseIf _3000_3X16.GetPixel(xX + (w * 3), yy).G = 255 Then
+                ElseIf mask.GetPixel(xX + (w * 3), yy).G = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y, Color.FromArgb(255, 0, CInt(frame.GetPixel(X + (w * 3 * zoom), Y).G), 0))
-                ElseIf _3000_3X16.GetPixel(xX + (w * 3), yy).B = 255 Then
+                ElseIf mask.GetPixel(xX + (w * 3), yy).B = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y, Color.FromArgb(255, 0, 0, CInt(frame.GetPixel(X + (w * 3 * zoom), Y).G)))
                 End If
 
@@ -315,18 +315,18 @@
                 Dim xX As Integer = Math.Floor(X / zoom)
                 Dim yy As Integer = Math.Floor(Y / zoom)
                 mColor = frame.GetPixel(X, Y).G
-                If _3000_3X16.GetPixel(xX + (w * 4), yy).R = 255 Then
+                If mask.GetPixel(xX + (w * 4), yy).R = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y + (w * 2 * zoom), Color.FromArgb(255, CInt(frame.GetPixel(X + (w * 4 * zoom), Y).G), 0, 0))
-                ElseIf _3000_3X16.GetPixel(xX + (w * 4), yy).G = 255 Then
+                ElseIf mask.GetPixel(xX + (w * 4), yy).G = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y + (w * 2 * zoom), Color.FromArgb(255, 0, CInt(frame.GetPixel(X + (w * 4 * zoom), Y).G), 0))
-                ElseIf _3000_3X16.GetPixel(xX + (w * 4), yy).B = 255 Then
+                ElseIf mask.GetPixel(xX + (w * 4), yy).B = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y + (w * 2 * zoom), Color.FromArgb(255, 0, 0, CInt(frame.GetPixel(X + (w * 4 * zoom), Y).G)))
                 End If
 
             Next
         Next
         ' Each read of a resource gives a new mask bitmap, so this one is released here.
-        _3000_3X16.Dispose()
+        mask.Dispose()
         SaveAsCrossFile = CrossBitmap
     End Function
     ''' <summary>
@@ -403,7 +403,7 @@
     ''' little-endian bytes into a readable hex number: "3000" becomes "0030", which is 48.
     ''' hexDigits must equal the padded length of val.
     ''' </summary>
-    Private Function reverseBigIndianHexString(ByVal val As String, ByVal hexDigits As Integer) As String
+    Private Function reverseLittleEndianHexString(ByVal val As String, ByVal hexDigits As Integer) As String
         While val.Length < hexDigits
             val = "0" & val
         End While
@@ -415,7 +415,7 @@
             i += 1
             loopValue -= 2
         End While
-        reverseBigIndianHexString = finalString
+        reverseLittleEndianHexString = finalString
     End Function
 #End Region
 End Class

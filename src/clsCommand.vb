@@ -33,7 +33,7 @@ Public Class clsCommand
         Dim msgList As ArrayList
         Dim numBloc As Double
         Dim block As String
-        Dim jsonBlock As String
+        Dim namedFileBlock As String
         Try ' checks
             msgList = New ArrayList    ' intialization of msg list
             msgList.Clear()
@@ -100,13 +100,13 @@ Public Class clsCommand
                 ElseIf numBloc > 0 Then ' if data > 400 characters
 
                     For BlockNumber = 0 To numBloc - 1
-                        jsonBlock = DataField.Substring(400 * BlockNumber, 400) ' extract block of data and create corresponding message
-                        msgList.Add("W" & FileType & filePath & " " & convHex(Hex(BlockNumber + 1), 4) & jsonBlock)
+                        namedFileBlock = DataField.Substring(400 * BlockNumber, 400) ' extract block of data and create corresponding message
+                        msgList.Add("W" & FileType & filePath & " " & convHex(Hex(BlockNumber + 1), 4) & namedFileBlock)
                     Next BlockNumber
-                    jsonBlock = DataField.Substring(400 * numBloc) ' extract last block of data and create corresponding message
+                    namedFileBlock = DataField.Substring(400 * numBloc) ' extract last block of data and create corresponding message
                     ' The last block of a multi-block named file carries FFFF instead of its
                     ' sequence number.
-                    msgList.Add("W" & FileType & filePath & " " & Hex(65535) & jsonBlock)
+                    msgList.Add("W" & FileType & filePath & " " & Hex(65535) & namedFileBlock)
 
                 End If 'end numbloc check
             Else

@@ -230,11 +230,11 @@ Public Class clsDevice
     ''' The checksum covers command and path only.
     ''' </summary>
     Public Function readFileFromDevice(ByVal pathAndFilename As String, Optional ByVal command As String = "RN", Optional ByVal EndingFlag As String = "WNFFFF") As String
-        Dim asdfg
+        Dim checksum As String
         Dim readPacket, writePacket As String
-        Dim T As Boolean
+        Dim endingFlagSeen As Boolean
         Dim gotoTimeout As Integer
-        Dim tmpInt As Char
+        Dim receivedChar As Char
         Dim tmpCount As Integer
 
 
@@ -249,12 +249,12 @@ Public Class clsDevice
         Thread.Sleep(gotoTimeout)
 
 
-        asdfg = calcCheckSum(command & pathAndFilename)
+        checksum = calcCheckSum(command & pathAndFilename)
         ' Example: command "RN" with an empty path gives checksum "00A5".
-        writePacket = Chr(1) & "Z" & Address & Chr(2) & command & pathAndFilename & Chr(3) & convHex(CType(asdfg, String), 4) & Chr(4)
+        writePacket = Chr(1) & "Z" & Address & Chr(2) & command & pathAndFilename & Chr(3) & convHex(checksum, 4) & Chr(4)
 
         readPacket = ""
-        T = False
+        endingFlagSeen = False
 
         Select Case ConnectionType
             Case Is = "Comm Port"
@@ -274,8 +274,8 @@ Public Class clsDevice
                     End Try
 
 
-                    tmpInt = Chr(m_CommPort.InputStream(0))
-                    If tmpInt.ToString = "" Or tmpInt = "" Then
+                    receivedChar = Chr(m_CommPort.InputStream(0))
+                    If receivedChar.ToString = "" Or receivedChar = "" Then
 
                         ' Each empty poll costs 100 of the budget but sleeps only 20 ms. With
                         ' Timeout 500 the sixth empty poll in a row throws. Any received
@@ -286,15 +286,15 @@ Public Class clsDevice
                             Throw New Exception("Έξάντληση χρονικού ορίου.Καμία συσκευή δεν ανταποκρίθηκε. Παρακαλώ δοκιμάστε ξανά.")
                         End If
 
-                    ElseIf tmpInt = Chr(4) And T = True Then
+                    ElseIf receivedChar = Chr(4) And endingFlagSeen = True Then
 
-                        readPacket += tmpInt
+                        readPacket += receivedChar
                         Exit While
 
                     Else
-                        readPacket += tmpInt
+                        readPacket += receivedChar
                         If readPacket.IndexOf(EndingFlag) > -1 Then
-                            T = True
+                            endingFlagSeen = True
                         End If
                         tmpCount = CInt(Timeout)
                     End If
@@ -315,7 +315,7 @@ Public Class clsDevice
 
         Dim readPacket As String
         Dim gotoTimeout As Integer
-        Dim tmpInt As Char
+        Dim receivedChar As Char
         Dim tmpCount As Integer
 
         Select Case True
@@ -340,8 +340,8 @@ Public Class clsDevice
                         m_CommPort.Read(1)
                     Catch ex As Exception
                     End Try
-                    tmpInt = Chr(m_CommPort.InputStream(0))
-                    If tmpInt.ToString = "" Or tmpInt = "" Then
+                    receivedChar = Chr(m_CommPort.InputStream(0))
+                    If receivedChar.ToString = "" Or receivedChar = "" Then
 
                         ' With Timeout 500 the eleventh empty poll in a row throws, after
                         ' about 550 ms of sleeping.
@@ -352,11 +352,11 @@ Public Class clsDevice
                             Throw New Exception("Έξάντληση χρονικού ορίου.Καμία συσκευή δεν ανταποκρίθηκε. Παρακαλώ δοκιμάστε ξανά.")
                         End If
 
-                    ElseIf tmpInt = Chr(4) Then
+                    ElseIf receivedChar = Chr(4) Then
                         Exit Do
                     Else
                         tmpCount = CInt(Timeout)
-                        readPacket = readPacket & tmpInt
+                        readPacket = readPacket & receivedChar
                     End If
                 Loop
 

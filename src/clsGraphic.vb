@@ -26,33 +26,33 @@ Public Class clsGraphic
                 Dim i As Integer
                 Dim j As Integer
                 Dim strBit As String
-                Dim a As Boolean = False
+                Dim inFraming As Boolean = False
 
-                Dim isWideChar As Integer = 0
+                Dim headerCharsLeft As Integer = 0
                 Dim k As Integer = 0
                 ' Everything from Chr(1) or Chr(3) through the closing Chr(2) or Chr(4) is
                 ' skipped, both ends included, because the closing test runs after the append.
                 For k = 0 To Me.grph_Data.Length - 1
                     If Me.grph_Data(k) = Chr(1) Or Me.grph_Data(k) = Chr(3) Then
-                        a = True
+                        inFraming = True
                     End If
                     ' A "W" drops itself and the next 8 characters: the counter starts at 9 and
                     ' falls by one per character, the "W" included.
                     If Me.grph_Data(k) = "W" Then
-                        isWideChar = 9
+                        headerCharsLeft = 9
 
                     End If
-                    If isWideChar = 0 Then
-                        If Not a Then
+                    If headerCharsLeft = 0 Then
+                        If Not inFraming Then
                             ' Each remaining hex digit becomes four bits, most significant first,
                             ' so "A" gives "1010" and one digit covers four cells.
                             strBit = strBit & DecToBin(CInt("&H" & grph_Data(k)), 4)
                         End If
                     Else
-                        isWideChar = isWideChar - 1
+                        headerCharsLeft = headerCharsLeft - 1
                     End If
                     If Me.grph_Data(k) = Chr(2) Or Me.grph_Data(k) = Chr(4) Then
-                        a = False
+                        inFraming = False
                     End If
                 Next
                 Dim b As Integer
@@ -62,11 +62,11 @@ Public Class clsGraphic
                     bitMatrix = New Bitmap(Me.grph_Width * zoom, Me.grph_Height * zoom)
 
                     b = 0
-                    Dim a2 As Short = 0
+                    Dim gridGap As Short = 0
                     ' Above zoom 1 each source pixel is drawn as a (zoom-1) square, and the last
                     ' row and column of its cell are left unset, giving a one-pixel grid. At zoom
                     ' 4 that is a 3x3 dot in each 4x4 cell.
-                    If zoom > 1 Then a2 = 1
+                    If zoom > 1 Then gridGap = 1
 
                     ' Only at zoom 1 is the bit string padded with "0", to one more than the pixel
                     ' count. At larger zooms a short string makes strBit(b) throw, and the outer
@@ -86,8 +86,8 @@ Public Class clsGraphic
                             ' b counts cells, not bitmap pixels, so one bit is read per
                             ' zoom-by-zoom cell.
                             If strBit(b) = "1" Then
-                                For j = 0 To zoom - 1 - a2
-                                    For i = 0 To zoom - 1 - a2
+                                For j = 0 To zoom - 1 - gridGap
+                                    For i = 0 To zoom - 1 - gridGap
                                         Try
                                             bitMatrix.SetPixel(col2 + i, col1 + j, frColor)
                                         Catch ex As Exception
@@ -96,8 +96,8 @@ Public Class clsGraphic
 
                                 Next
                             Else
-                                For j = 0 To zoom - 1 - a2
-                                    For i = 0 To zoom - 1 - a2
+                                For j = 0 To zoom - 1 - gridGap
+                                    For i = 0 To zoom - 1 - gridGap
                                         Try
                                             bitMatrix.SetPixel(col2 + i, col1 + j, bkColor)
                                         Catch ex As Exception
@@ -128,8 +128,8 @@ Public Class clsGraphic
                 Try
                     bitMatrix = New Bitmap(Me.grph_Width * zoom, Me.grph_Height * zoom)
                     i = 0
-                    Dim a2 As Short = 0
-                    If zoom > 1 Then a2 = 1
+                    Dim gridGap As Short = 0
+                    If zoom > 1 Then gridGap = 1
 
                     If b.Length < (bitMatrix.Height * bitMatrix.Width * 2) And zoom = 1 Then
                         For c = b.Length To (bitMatrix.Height * bitMatrix.Width)
@@ -139,8 +139,8 @@ Public Class clsGraphic
                     For j = 0 To bitMatrix.Height - 1 Step zoom
                         For k = 0 To bitMatrix.Width - 1 Step zoom
 
-                            For col As Integer = 0 To zoom - 1 - a2
-                                For row As Integer = 0 To zoom - 1 - a2
+                            For col As Integer = 0 To zoom - 1 - gridGap
+                                For row As Integer = 0 To zoom - 1 - gridGap
                                     Try
                                         ' Bad or missing digits throw here and are caught per
                                         ' pixel, so that cell stays unset and drawing goes on.
@@ -170,28 +170,28 @@ Public Class clsGraphic
                 Dim i As Integer
                 Dim j As Integer
                 Dim strBit As String
-                Dim a As Boolean = False
+                Dim inFraming As Boolean = False
 
-                Dim isWideChar As Integer = 0
+                Dim headerCharsLeft As Integer = 0
                 Dim k As Integer = 0
                 For k = 0 To Me.grph_Data.Length - 1
                     If Me.grph_Data(k) = Chr(1) Or Me.grph_Data(k) = Chr(3) Then
-                        a = True
+                        inFraming = True
                     End If
                     If Me.grph_Data(k) = "W" Then
-                        isWideChar = 9
+                        headerCharsLeft = 9
 
                     End If
-                    If isWideChar = 0 Then
-                        If Not a Then
+                    If headerCharsLeft = 0 Then
+                        If Not inFraming Then
                             strBit = strBit & Me.grph_Data(k)
 
                         End If
                     Else
-                        isWideChar = isWideChar - 1
+                        headerCharsLeft = headerCharsLeft - 1
                     End If
                     If Me.grph_Data(k) = Chr(2) Or Me.grph_Data(k) = Chr(4) Then
-                        a = False
+                        inFraming = False
                     End If
                 Next
                 Dim b As Integer
@@ -199,8 +199,8 @@ Public Class clsGraphic
                     bitMatrix = New Bitmap(Me.grph_Width * zoom, Me.grph_Height * zoom)
 
                     b = 0
-                    Dim a2 As Short = 0
-                    If zoom > 1 Then a2 = 1
+                    Dim gridGap As Short = 0
+                    If zoom > 1 Then gridGap = 1
 
                     If strBit.Length < (bitMatrix.Height * bitMatrix.Width * 2) And zoom = 1 Then
 
@@ -215,8 +215,8 @@ Public Class clsGraphic
                         For col2 = 0 To bitMatrix.Width - 1 Step zoom
 
 
-                            For j = 0 To zoom - 1 - a2
-                                For i = 0 To zoom - 1 - a2
+                            For j = 0 To zoom - 1 - gridGap
+                                For i = 0 To zoom - 1 - gridGap
 
                                     Try
                                         ' The two digits index frmMain.clrObjAr, and that button's

@@ -24,7 +24,7 @@ Public Class frmBrightness
             ' The sign address is the base hex address plus the chosen sign number minus one,
             ' padded to two digits. For example, base "01" and sign 3 give "03".
             frmMain.device.Address = frmMain.device.convHex(Hex(CInt("&H" & frmMain.device.Address) + CInt(ComboBoxSelectDevice.Text) - 1), 2)
-            Dim manualStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "ES3" + Chr(4))
+            Dim activateStr As String = (Chr(1) + "Z" + frmMain.device.Address + Chr(2) + "ES3" + Chr(4))
             Dim commandStr As String = ""
             Dim commandStr2 As String = ""
             If RadioButtonManual.Checked Then
@@ -48,7 +48,7 @@ Public Class frmBrightness
                 System.Threading.Thread.Sleep(200)
             End If
             ' This is written last, after the mode and level commands.
-            frmMain.device.writeToDevice(manualStr)
+            frmMain.device.writeToDevice(activateStr)
             Me.Cursor = Cursors.WaitCursor
             System.Threading.Thread.Sleep(2000)
             Me.Cursor = Cursors.Default

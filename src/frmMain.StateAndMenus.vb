@@ -78,10 +78,10 @@ Partial Public Class frmMain
         lblDeviceInfo.BackColor = Color.Gray
 
 
-        Dim a As frmSetPassword
-        a = New frmSetPassword
-        a.StartPosition = FormStartPosition.CenterParent
-        a.ShowDialog()
+        Dim DlgPassword As frmSetPassword
+        DlgPassword = New frmSetPassword
+        DlgPassword.StartPosition = FormStartPosition.CenterParent
+        DlgPassword.ShowDialog()
 
         Me.BackColor = Color.DarkGreen
         GroupBoxAnimations.BackColor = Color.DarkGreen
@@ -145,10 +145,10 @@ Partial Public Class frmMain
         lblDeviceInfo.BackColor = Color.Gray
 
 
-        Dim a As frmSignalStrength
-        a = New frmSignalStrength
-        a.StartPosition = FormStartPosition.CenterParent
-        a.ShowDialog()
+        Dim DlgSignalStrength As frmSignalStrength
+        DlgSignalStrength = New frmSignalStrength
+        DlgSignalStrength.StartPosition = FormStartPosition.CenterParent
+        DlgSignalStrength.ShowDialog()
 
         Me.BackColor = Color.DarkGreen
         GroupBoxAnimations.BackColor = Color.DarkGreen
@@ -162,12 +162,12 @@ Partial Public Class frmMain
 
     Private Sub AboutToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem1.Click
 
-        Dim a As New SplashScreen1
-        a.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
-        a.ControlBox = True
-        a.ShowDialog()
-        a.FormBorderStyle = Windows.Forms.FormBorderStyle.None
-        a.ControlBox = False
+        Dim DlgAbout As New SplashScreen1
+        DlgAbout.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
+        DlgAbout.ControlBox = True
+        DlgAbout.ShowDialog()
+        DlgAbout.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        DlgAbout.ControlBox = False
 
     End Sub
 

@@ -102,26 +102,26 @@ Partial Public Class frmMain
         ' Focus is a method call here. It moves focus to the list and returns whether that worked.
         If ListViewScenarioOnDuty.Focus Then
             Try
-                Dim ix As Integer
+                Dim sItem As Integer
                 ' When the selection is cleared, SelectedIndices(0) throws, and the empty catch
                 ' ignores the event.
-                ix = Me.ListViewScenarioOnDuty.SelectedIndices(0)
-                Dim newx As clsSelectedAnim
-                newx = MMDLsOnDuty(ix)
+                sItem = Me.ListViewScenarioOnDuty.SelectedIndices(0)
+                Dim anim As clsSelectedAnim
+                anim = MMDLsOnDuty(sItem)
 
-                ComboBoxAnimationLibrary.SelectedIndex = newx.animIndex
+                ComboBoxAnimationLibrary.SelectedIndex = anim.animIndex
                 ' Font, template, text lines, frame and flashing are restored only for library
                 ' entry 0.
                 If ComboBoxAnimationLibrary.SelectedIndex = 0 Then
-                    ComboBoxFont.SelectedIndex = newx.FontIndex
-                    ComboBoxTemplate.SelectedIndex = newx.TemplateIndex
-                    TextBoxLine1.Text = newx.line1Data
-                    TextBoxLine2.Text = newx.line2Data
-                    CheckBoxBlueFrame.Checked = newx.BlueFrame
-                    CheckBoxFlashing.Checked = newx.line1Flashing
-                    CheckBox1.Checked = newx.line2Flashing
+                    ComboBoxFont.SelectedIndex = anim.FontIndex
+                    ComboBoxTemplate.SelectedIndex = anim.TemplateIndex
+                    TextBoxLine1.Text = anim.line1Data
+                    TextBoxLine2.Text = anim.line2Data
+                    CheckBoxBlueFrame.Checked = anim.BlueFrame
+                    CheckBoxFlashing.Checked = anim.line1Flashing
+                    CheckBox1.Checked = anim.line2Flashing
                 End If
-                NumericUpDownDuration.Value = newx.duration
+                NumericUpDownDuration.Value = anim.duration
                 ComboBoxAnimationLibrary.Enabled = False
                 btnCancel.Visible = True
                 ButtonAdd.Text = "Ενημέρωση"
@@ -321,42 +321,42 @@ Partial Public Class frmMain
     Private Sub uploadFileToDevice(ByVal path As String, ByVal deviceFilePath As String)
 
         '*** Variables ***
-        Dim tmplt As String
+        Dim frames As String
         Dim command As String
-        Dim id As Integer
-        Dim Comm As String
-        Dim ack As String
+        Dim rfPieceLength As Integer
+        Dim askCounter As String
+        Dim resetCounter As String
         Dim pck As New clsPacket
         Dim idSP As Short
-        Dim strtemp As String
+        Dim rfPiece As String
         Dim i As Integer
         Dim data() As Byte
-        Dim iChar As String
+        Dim hexData As String
         Dim chunk As String
         Dim response As String
         Dim RetriesNumber As Short
 
         data = My.Computer.FileSystem.ReadAllBytes(path)
-        iChar = ""
+        hexData = ""
         '------------
-        'iChar holds the bytes of the file.
+        'hexData holds the bytes of the file.
         '------------
 
         For i = 0 To data.Length - 1
             ' Each byte is turned into hex text with Hex, then passed through convHex with width
             ' 2. The frame carries text, not raw bytes.
-            iChar = iChar + convHex(Hex(data(i)), 2)
+            hexData = hexData + convHex(Hex(data(i)), 2)
         Next
-        tmplt = pck.FrameCreationW(CShort("&H" & device.Address), calcTypecd(device.DeviceType), iChar, _
+        frames = pck.FrameCreationW(CShort("&H" & device.Address), calcTypecd(device.DeviceType), hexData, _
         1, Chr(78), Chr(67), deviceFilePath)
 
-        ' The "SP" command is written once before any packet. The "GP" command in Comm is what
-        ' asks the device for the reply that is checked below.
-        ack = Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "SP" & Chr(4)
+        ' The "SP" command is written once before any packet. The "GP" command in askCounter is
+        ' what asks the device for the reply that is checked below.
+        resetCounter = Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "SP" & Chr(4)
 
-        Comm = Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "GP" & Chr(4)
+        askCounter = Chr(1) & "Z" & convHex(device.Address, 2) & Chr(2) & "GP" & Chr(4)
 
-        device.writeToDevice(ack)
+        device.writeToDevice(resetCounter)
         ' idSP is the counter expected in the next acknowledgement. It starts at 2, goes up by 2
         ' when a packet is accepted and by 1 on each failed attempt.
         idSP = 2
@@ -364,11 +364,11 @@ Partial Public Class frmMain
         ' every accepted packet.
         RetriesNumber = 5
         ' Over RF a packet is written in pieces of at most 240 characters.
-        id = 240
-        While tmplt.Length > 0 'split into command packets
+        rfPieceLength = 240
+        While frames.Length > 0 'split into command packets
             ' A packet runs up to and including the next Chr(4), so the frame built above must end
             ' each packet with that character.
-            chunk = tmplt.Substring(0, tmplt.IndexOf(Chr(4)) + 1)
+            chunk = frames.Substring(0, frames.IndexOf(Chr(4)) + 1)
             command = chunk
             Do
                 response = "" 'initialize response: where device replies
@@ -377,13 +377,13 @@ Partial Public Class frmMain
                         Try
                             ' Substring throws when fewer than 240 characters remain, so the catch
                             ' sends the shorter tail as the last piece.
-                            strtemp = chunk.Substring(0, id)
-                            chunk = chunk.Remove(0, id)
+                            rfPiece = chunk.Substring(0, rfPieceLength)
+                            chunk = chunk.Remove(0, rfPieceLength)
                         Catch ex As Exception
-                            strtemp = chunk
+                            rfPiece = chunk
                             chunk = ""
                         End Try
-                        device.writeToDevice(strtemp)
+                        device.writeToDevice(rfPiece)
                         Thread.Sleep(100)
                         If My.Settings.RFCommunication = True Then
                             Thread.Sleep(600)
@@ -392,14 +392,14 @@ Partial Public Class frmMain
 
                     ' The full packet is put back so a retry sends it again from the start.
                     chunk = command
-                    response = device.readFromDevice(Comm)
+                    response = device.readFromDevice(askCounter)
                     Thread.Sleep(100)
                     If My.Settings.RFCommunication = True Then
                         Thread.Sleep(600)
                     End If
                 Else
                     ' Without RF, the packet and the GP query go out together in one call.
-                    response = device.readFromDevice(chunk & Comm)
+                    response = device.readFromDevice(chunk & askCounter)
                     Thread.Sleep(100)
 
                 End If
@@ -424,7 +424,7 @@ Partial Public Class frmMain
 
             Loop
             ' The packet is dropped from the frame only after the device has accepted it.
-            tmplt = tmplt.Remove(0, (tmplt.IndexOf(Chr(4)) + 1))
+            frames = frames.Remove(0, (frames.IndexOf(Chr(4)) + 1))
 
         End While
 
@@ -608,18 +608,18 @@ Partial Public Class frmMain
         tmpPreviewScenarioTimer = TimerPreviewScenario.Enabled
         tmpPeriodicTestingTimer = TimerPeriodicDeviceTest.Enabled
 
-        Dim sender1 As New frmProgress
+        Dim DlgProgress As New frmProgress
 
         ' A tabFlag outside 1 to 3 leaves MMDLs_All unset.
         Select Case tabFlag
             Case 1
-                sender1.MMDLs_All = MMDLsOpen
+                DlgProgress.MMDLs_All = MMDLsOpen
             Case 2
-                sender1.MMDLs_All = MMDLsClosed
+                DlgProgress.MMDLs_All = MMDLsClosed
             Case 3
-                sender1.MMDLs_All = MMDLsOnDuty
+                DlgProgress.MMDLs_All = MMDLsOnDuty
         End Select
-        sender1.scenarioTypeFlag = tabFlag
+        DlgProgress.scenarioTypeFlag = tabFlag
 
         Me.Enabled = False
         Me.BackColor = System.Drawing.Color.Gray
@@ -634,15 +634,15 @@ Partial Public Class frmMain
         ' A minimized form has no visible parent to center on, so the dialog is centered on the
         ' screen.
         If Me.WindowState = FormWindowState.Minimized Then
-            sender1.StartPosition = FormStartPosition.CenterScreen
+            DlgProgress.StartPosition = FormStartPosition.CenterScreen
         Else
-            sender1.StartPosition = FormStartPosition.CenterParent
+            DlgProgress.StartPosition = FormStartPosition.CenterParent
         End If
         tmpAddress = device.Address
 
         TmrPreview.Stop()
-        sender1.ShowDialog()
-        sender1.Dispose()
+        DlgProgress.ShowDialog()
+        DlgProgress.Dispose()
         TmrPreview.Start()
         ' The address is restored after the dialog, so any change made to it during the dialog is
         ' undone.
@@ -766,7 +766,7 @@ Partial Public Class frmMain
     Private Sub SetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
 
-        Dim sender1 As New frmBrightness
+        Dim DlgBrightness As New frmBrightness
 
         Me.Enabled = False
         Me.BackColor = System.Drawing.Color.Gray
@@ -777,8 +777,8 @@ Partial Public Class frmMain
         Me.GroupBoxScenarioWhenPharmacyOnDuty.BackColor = System.Drawing.Color.Gray
         Dim StoredLabelColor As Color = Me.lblDeviceInfo.BackColor
         Me.lblDeviceInfo.BackColor = System.Drawing.Color.Gray
-        sender1.StartPosition = FormStartPosition.CenterParent
-        sender1.ShowDialog()
+        DlgBrightness.StartPosition = FormStartPosition.CenterParent
+        DlgBrightness.ShowDialog()
         Me.BackColor = System.Drawing.Color.DarkGreen
         Me.GroupBoxAnimations.BackColor = System.Drawing.Color.DarkGreen
         Me.GroupBox1.BackColor = System.Drawing.Color.DarkGreen

@@ -1,27 +1,27 @@
 Public Class frmSetPassword
 
   Private Sub ButtonSetNewPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSetNewPassword.Click
-    Dim CodeOLD As String = frmMain.device.Address
+    Dim baseAddress As String = frmMain.device.Address
     Dim x As Int16
-    Dim cmd As String = "01020304"
+    Dim newPassword As String = "01020304"
     Me.Cursor = Cursors.WaitCursor
 
     For x = 0 To frmMain.device.No - 1
       ' Each device address is the base address plus x, as two hex digits; base "0A" with x = 3
       ' gives "0D".
-      frmMain.device.Address = frmMain.device.convHex(Hex(CInt("&H" & CodeOLD) + x), 2)
-      cmd = frmMain.device.convHex(Hex(NumericUpDownPasswordPart1.Value), 2) _
+      frmMain.device.Address = frmMain.device.convHex(Hex(CInt("&H" & baseAddress) + x), 2)
+      newPassword = frmMain.device.convHex(Hex(NumericUpDownPasswordPart1.Value), 2) _
         + frmMain.device.convHex(Hex(NumericUpDownPasswordPart2.Value), 2) _
         + frmMain.device.convHex(Hex(NumericUpDownPasswordPart3.Value), 2) _
         + frmMain.device.convHex(Hex(NumericUpDownPasswordPart4.Value), 2)
-      frmMain.device.setPassword(cmd)
+      frmMain.device.setPassword(newPassword)
       ' Restores the base so the next pass counts from it and the device ends on its original
       ' address.
-      frmMain.device.Address = CodeOLD
+      frmMain.device.Address = baseAddress
     Next
 
-    ' With No at zero, cmd keeps its initial value.
-    frmMain.device.Password = cmd
+    ' With No at zero, newPassword keeps its initial value.
+    frmMain.device.Password = newPassword
     My.Settings.Password = frmMain.device.Password
     Me.Cursor = Cursors.Default
 
