@@ -69,8 +69,8 @@
                         End If
                         Dim j As Integer
                         For j = 0 To ColorArray.Count - 1
-                            Dim i As clsCustomColor = ColorArray(j)
-                            If pixelHex = i.getCustomColorName Then
+                            Dim paletteColor As clsCustomColor = ColorArray(j)
+                            If pixelHex = paletteColor.getCustomColorName Then
                                 Exit For
                             End If
                         Next
@@ -210,14 +210,14 @@
             pFrame.graphicType = fileStringValue.Substring(8, 2)
             ' The stored time is in steps of 15, so a stored 0x000A gives frameTime 150.
             pFrame.frameTime = 15 * CInt("&H" + reverseLittleEndianHexString(fileStringValue.Substring(10, 4), 4))
-            Dim tmpBitmap As New clsGraphic
-            tmpBitmap.grph_Type = pFrame.graphicType
-            tmpBitmap.grph_Width = framesSize.Width
-            tmpBitmap.grph_Height = framesSize.Height
+            Dim frameGraphic As New clsGraphic
+            frameGraphic.grph_Type = pFrame.graphicType
+            frameGraphic.grph_Width = framesSize.Width
+            frameGraphic.grph_Height = framesSize.Height
             ' frameStart is a byte offset into the whole file, so it is read from tmpStringValue,
             ' not the trimmed copy, and doubled for two hex characters per byte. Each pixel takes
             ' one byte, so a 10×8 frame takes 80 bytes.
-            tmpBitmap.grph_Data = tmpStringValue.Substring(frameStart * 2, framesSize.Width * framesSize.Height * 2)
+            frameGraphic.grph_Data = tmpStringValue.Substring(frameStart * 2, framesSize.Width * framesSize.Height * 2)
             Dim enableDisableFeatures = "48_G_BelteFen"
             Dim zM As Int16
             ' enableDisableFeatures is fixed, so zM is always 4.
@@ -236,12 +236,12 @@
                     zM = 4
             End Select
             If NormalAnimation Then
-                pFrame.frameImage = SaveAsSmallAnimation(tmpBitmap.getBitmapFromString(zM, Color.Black, Color.Green), zM)
+                pFrame.frameImage = SaveAsSmallAnimation(frameGraphic.getBitmapFromString(zM, Color.Black, Color.Green), zM)
             Else
-                pFrame.frameImage = SaveAsCrossFile(tmpBitmap.getBitmapFromString(zM, Color.Black, Color.Green), zM)
+                pFrame.frameImage = SaveAsCrossFile(frameGraphic.getBitmapFromString(zM, Color.Black, Color.Green), zM)
             End If
-            tmpBitmap.grph_Width = 48
-            tmpBitmap.grph_Height = 48
+            frameGraphic.grph_Width = 48
+            frameGraphic.grph_Height = 48
             FRAMES.Add(pFrame)
 
             fileStringValue = fileStringValue.Remove(0, 16)
@@ -275,8 +275,8 @@
         End Select
 
         w = 16
-        Dim mColor As Integer
-        mColor = 0
+        Dim brightness As Integer
+        brightness = 0
         For Y = 0 To w * zoom - 1
             For X = 0 To w * 3 * zoom - 1
                 Dim xX As Integer = Math.Floor(X / zoom)
@@ -284,13 +284,13 @@
                 ' Only the source green channel is used as brightness, and the mask pixel picks
                 ' which output channel carries it. Cells where the mask has none of R, G or B at
                 ' 255 stay transparent.
-                mColor = frame.GetPixel(X, Y).G
+                brightness = frame.GetPixel(X, Y).G
                 If mask.GetPixel(xX, yy).R = 255 Then
-                    CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, mColor, 0, 0))
+                    CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, brightness, 0, 0))
                 ElseIf mask.GetPixel(xX, yy).G = 255 Then
-                    CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, 0, mColor, 0))
+                    CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, 0, brightness, 0))
                 ElseIf mask.GetPixel(xX, yy).B = 255 Then
-                    CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, 0, 0, mColor))
+                    CrossBitmap.SetPixel(X, Y + (w * zoom), Color.FromArgb(255, 0, 0, brightness))
                 End If
 
             Next
@@ -299,7 +299,7 @@
             For X = 0 To (w * zoom) - 1
                 Dim xX As Integer = Math.Floor(X / zoom)
                 Dim yy As Integer = Math.Floor(Y / zoom)
-                mColor = frame.GetPixel(X + (w * 3 * zoom), Y).G
+                brightness = frame.GetPixel(X + (w * 3 * zoom), Y).G
                 If mask.GetPixel(xX + (w * 3), yy).R = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y, Color.FromArgb(255, CInt(frame.GetPixel(X + (w * 3 * zoom), Y).G), 0, 0))
                 ElseIf mask.GetPixel(xX + (w * 3), yy).G = 255 Then
@@ -314,7 +314,7 @@
             For X = 0 To (w * zoom) - 1
                 Dim xX As Integer = Math.Floor(X / zoom)
                 Dim yy As Integer = Math.Floor(Y / zoom)
-                mColor = frame.GetPixel(X, Y).G
+                brightness = frame.GetPixel(X, Y).G
                 If mask.GetPixel(xX + (w * 4), yy).R = 255 Then
                     CrossBitmap.SetPixel(X + (w * zoom), Y + (w * 2 * zoom), Color.FromArgb(255, CInt(frame.GetPixel(X + (w * 4 * zoom), Y).G), 0, 0))
                 ElseIf mask.GetPixel(xX + (w * 4), yy).G = 255 Then

@@ -79,9 +79,9 @@ Public Class clsGraphic
                         Next
 
                     End If
-                    Dim col1, col2 As Integer
-                    For col1 = 0 To bitMatrix.Height - 1 Step zoom
-                        For col2 = 0 To bitMatrix.Width - 1 Step zoom
+                    Dim cellY, cellX As Integer
+                    For cellY = 0 To bitMatrix.Height - 1 Step zoom
+                        For cellX = 0 To bitMatrix.Width - 1 Step zoom
 
                             ' b counts cells, not bitmap pixels, so one bit is read per
                             ' zoom-by-zoom cell.
@@ -89,7 +89,7 @@ Public Class clsGraphic
                                 For j = 0 To zoom - 1 - gridGap
                                     For i = 0 To zoom - 1 - gridGap
                                         Try
-                                            bitMatrix.SetPixel(col2 + i, col1 + j, frColor)
+                                            bitMatrix.SetPixel(cellX + i, cellY + j, frColor)
                                         Catch ex As Exception
                                         End Try
                                     Next
@@ -99,7 +99,7 @@ Public Class clsGraphic
                                 For j = 0 To zoom - 1 - gridGap
                                     For i = 0 To zoom - 1 - gridGap
                                         Try
-                                            bitMatrix.SetPixel(col2 + i, col1 + j, bkColor)
+                                            bitMatrix.SetPixel(cellX + i, cellY + j, bkColor)
                                         Catch ex As Exception
                                         End Try
                                     Next
@@ -139,15 +139,15 @@ Public Class clsGraphic
                     For j = 0 To bitMatrix.Height - 1 Step zoom
                         For k = 0 To bitMatrix.Width - 1 Step zoom
 
-                            For col As Integer = 0 To zoom - 1 - gridGap
-                                For row As Integer = 0 To zoom - 1 - gridGap
+                            For dy As Integer = 0 To zoom - 1 - gridGap
+                                For dx As Integer = 0 To zoom - 1 - gridGap
                                     Try
                                         ' Bad or missing digits throw here and are caught per
                                         ' pixel, so that cell stays unset and drawing goes on.
                                         ' Unlike type 1, short data does not end the loop.
                                         Dim x As Integer = CInt("&H" & b(i) & b(i + 1))
-                                        Dim col1 As Color = Color.FromArgb(0, x, 0)
-                                        bitMatrix.SetPixel(k + row, j + col, col1)
+                                        Dim pixColor As Color = Color.FromArgb(0, x, 0)
+                                        bitMatrix.SetPixel(k + dx, j + dy, pixColor)
                                     Catch ex As Exception
                                     End Try
                                 Next
@@ -210,9 +210,9 @@ Public Class clsGraphic
                         Next
 
                     End If
-                    Dim col1, col2 As Integer
-                    For col1 = 0 To bitMatrix.Height - 1 Step zoom
-                        For col2 = 0 To bitMatrix.Width - 1 Step zoom
+                    Dim cellY, cellX As Integer
+                    For cellY = 0 To bitMatrix.Height - 1 Step zoom
+                        For cellX = 0 To bitMatrix.Width - 1 Step zoom
 
 
                             For j = 0 To zoom - 1 - gridGap
@@ -228,7 +228,7 @@ Public Class clsGraphic
 
                                         bt = frmMain.clrObjAr(x)
                                         Dim pixColor As Color = bt.BackColor
-                                        bitMatrix.SetPixel(col2 + i, col1 + j, pixColor)
+                                        bitMatrix.SetPixel(cellX + i, cellY + j, pixColor)
                                     Catch ex As Exception
                                     End Try
 

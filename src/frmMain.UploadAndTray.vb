@@ -176,12 +176,12 @@ Partial Public Class frmMain
         myFileStream = File.OpenRead(path + "\" + fileName + ".tmp")
 
         Try
-            Dim desszr As clsToSerialize = CType(serializer.Deserialize(myFileStream), clsToSerialize)
-            animationFile = desszr.Ser_animationFile
-            animationFile_small = desszr.Ser_animationFile_small
-            MMDLsOpen = desszr.Ser_MMDLsOpen
-            MMDLsClosed = desszr.Ser_MMDLsClosed
-            MMDLsOnDuty = desszr.Ser_MMDLsOnDuty
+            Dim ser As clsToSerialize = CType(serializer.Deserialize(myFileStream), clsToSerialize)
+            animationFile = ser.Ser_animationFile
+            animationFile_small = ser.Ser_animationFile_small
+            MMDLsOpen = ser.Ser_MMDLsOpen
+            MMDLsClosed = ser.Ser_MMDLsClosed
+            MMDLsOnDuty = ser.Ser_MMDLsOnDuty
         Finally
             ' Close the file, also when it cannot be read.
             myFileStream.Close()
@@ -267,18 +267,18 @@ Partial Public Class frmMain
             Dim j As Short
             For i = 1 To 100
                 If animationFile(i - 1) IsNot Nothing Then
-                    Dim str3 As String = Chr(1) & "Z00" & Chr(2) & "G" & Chr(82) _
+                    Dim askCRC As String = Chr(1) & "Z00" & Chr(2) & "G" & Chr(82) _
                                 & "flash:\" & "G" & Chr(92) & CStr(i) & ".adf" & Chr(4)
-                    Dim s2 As String = ""
+                    Dim reply As String = ""
                     ' With j starting at 2, the command is tried three times before the exception
                     ' is thrown.
                     j = 2 ' you will try the command j times
                     Do
-                        s2 = device.readFromDevice(str3)
+                        reply = device.readFromDevice(askCRC)
 
                         ' IndexOf > 0 means a CRC found at the very start of the reply does not
                         ' count as a match.
-                        If s2.IndexOf(Hex(animationFile(i - 1).CRC)) > 0 Then Exit Do
+                        If reply.IndexOf(Hex(animationFile(i - 1).CRC)) > 0 Then Exit Do
                         If j = 0 Then
                             Throw New System.Exception("Animation library is not sychronized with the device.")
                         End If

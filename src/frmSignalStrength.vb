@@ -47,8 +47,8 @@ Public Class frmSignalStrength
 
 
             Dim response As String
-            Dim readResponse As Integer
-            Dim readResponseInt As Integer
+            Dim countBefore As Integer
+            Dim countAfter As Integer
             Dim sumPercentageCalc As Integer = 0
 
             For progCount As Integer = 1 To 10
@@ -69,7 +69,7 @@ Public Class frmSignalStrength
                     Dim answer As String = frmMain.device.readFromDevice(cmdGetIntens)
                     Application.DoEvents()
                     ' Four hex characters read from three places past the Chr(2) in the reply.
-                    readResponse = CInt("&H" & answer.Substring(answer.IndexOf(Chr(2)) + 3, 4))
+                    countBefore = CInt("&H" & answer.Substring(answer.IndexOf(Chr(2)) + 3, 4))
                     ' Thirteen cmdGetTemp frames and one cmdGetIntens go out in one call; the
                     ' reading after this burst is compared with the one before it.
                     response = frmMain.device.readFromDevice(cmdGetTemp & cmdGetTemp & cmdGetTemp _
@@ -77,12 +77,12 @@ Public Class frmSignalStrength
                                                       & cmdGetTemp & cmdGetTemp & cmdGetTemp _
                                                       & cmdGetTemp & cmdGetTemp & cmdGetTemp _
                                                       & cmdGetTemp & cmdGetIntens)
-                    readResponseInt = CInt("&H" & response.Substring(response.IndexOf(Chr(2)) + 3, 4))
+                    countAfter = CInt("&H" & response.Substring(response.IndexOf(Chr(2)) + 3, 4))
 
 
                     ' A rise of 14 counts as 100%, e.g. 16 before and 26 after gives Floor(10 / 14
                     ' * 100) = 71.
-                    sumPercentageCalc = CInt(sumPercentageCalc + Math.Floor(((readResponseInt - readResponse) / 14) * 100))
+                    sumPercentageCalc = CInt(sumPercentageCalc + Math.Floor(((countAfter - countBefore) / 14) * 100))
                 Catch ex As Exception
                     ' A failed sample adds nothing, yet the average still divides by ten.
                     sumPercentageCalc += 0
